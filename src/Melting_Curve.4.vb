@@ -250,7 +250,7 @@ Partial Public Class Melting_Curve
         tempPlate = strResultPlate.ToUpper
 
         For i As Integer = 0 To cboSets.Items.Count - 1
-            Message += Create_Set(i, True, g, btm) & ControlChars.NewLine & ControlChars.NewLine & ControlChars.NewLine
+            Message += Create_Set(GetSetIndex(cboSets.Items(i).ToString), True, g, btm) & ControlChars.NewLine & ControlChars.NewLine & ControlChars.NewLine
         Next
 
         ' Layout: file-name header, Summary, the result plate without semicolons, then each set
@@ -450,18 +450,23 @@ Partial Public Class Melting_Curve
             ' Subfolders are handled the same way, each with only its own files.
             For Each PFile As String In F_FilesP
                 For Each FFile As String In F_Filess
-                    PlateFileName = PFile
                     DataFileName = FFile
 
                     Dim Message, strFile As String
                     Try
-                        ' MRun runs before the setup is parsed. After the batch, PlateFileName and
-                        ' DataFileName keep the last pair.
-                        MRun(True)
+                        ' The setup is parsed before MRun, so the run is analysed with its cutoffs.
+                        ' After the batch, PlateFileName and DataFileName keep the last pair.
                         Dim reader As New StreamReader(PFile)
                         Message = reader.ReadToEnd
                         reader.Close()
                         PlateSetUpOpen(Message)
+                        PlateFileName = PFile
+                        ' The wells are named from the plate buttons, as DrawButtons does.
+                        For Each obj As Control In New Plate_setup().Controls
+                            If obj.Tag IsNot Nothing Then SetsWellName(CInt(obj.Tag) - 1) = obj.Text
+                        Next
+                        MRun(True)
+                        tempPlate = strResultPlate.ToUpper
 
                         ' Unlike the menu saves, batch output has no Summary block. It only
                         ' includes sets that have wells, where ":" marks an empty list.
@@ -470,7 +475,7 @@ Partial Public Class Melting_Curve
                             If SetsWells(i).Length > 1 Then Message += Create_Set(i, True, g, btm) & ControlChars.NewLine & ControlChars.NewLine & ControlChars.NewLine
                         Next i
                         Try
-                            Dim tmp As String = PlateFileName.Substring(PlateFileName.LastIndexOf("\") + 1)
+                            Dim tmp As String = IO.Path.GetFileName(PlateFileName)
                             ' The result sits beside the data file. Example: C:\d\run1.unc with
                             ' p.pla gives C:\d\run1.unc-p.pla.xls.
                             strFile = DataFileName & "-" & tmp & ".xls"
@@ -497,8 +502,8 @@ Partial Public Class Melting_Curve
         Try
             ' With no plate file loaded the header says User settings. Any exception makes the
             ' header the single word Error.
-            If PlateFileName = "" Then strPlate = "User settings" Else strPlate = PlateFileName.Substring(PlateFileName.LastIndexOf("\") + 1)
-            strFile = DataFileName.Substring(DataFileName.LastIndexOf("\") + 1)
+            If PlateFileName = "" Then strPlate = "User settings" Else strPlate = IO.Path.GetFileName(PlateFileName)
+            strFile = IO.Path.GetFileName(DataFileName)
             strData = "Plate setup file " & ControlChars.Tab & strPlate & ControlChars.Tab & "Data file" & ControlChars.Tab & strFile & ControlChars.NewLine & ControlChars.NewLine
         Catch ex As Exception
             strData = "Error"

@@ -171,7 +171,7 @@ Partial Public Class Melting_Curve
                     Exit Sub
                 End If
 
-                mmNone.Text = SunitFile.Substring(SunitFile.LastIndexOf("\") + 1)
+                mmNone.Text = IO.Path.GetFileName(SunitFile)
                 mmNone.Visible = True
                 ' get TEMfile 
                 sfile = SunitFile.Substring(0, SunitFile.Length - 4) & ".tem"
