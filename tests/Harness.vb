@@ -15,7 +15,8 @@ Friend Module Harness
 
     ''' <summary>
     ''' Writes name.unc and name.tem into dir: 351 steps from 60 to 95 degrees. Wells 1-8 melt at
-    ''' 80, wells 9-16 at 82, wells 17-24 in two halves at 75 and 85, the others at 80.
+    ''' 80, wells 9-16 at 82, wells 17-24 in two halves at 75 and 85, well 25 (A4) at 80 over a
+    ''' wider range, the others at 80.
     ''' </summary>
     Function WriteRun(ByVal dir As String, Optional ByVal name As String = "run1") As String
         Directory.CreateDirectory(dir)
@@ -27,6 +28,7 @@ Friend Module Harness
                 Dim f As Double = Melt(t, 80)
                 If w > 8 And w <= 16 Then f = Melt(t, 82)
                 If w > 16 And w <= 24 Then f = (Melt(t, 75) + Melt(t, 85)) / 2
+                If w = 25 Then f = Melt(t, 80, 1.5)
                 unc.Append((2000 + w + 6000 * f - 10 * (t - 60)).ToString("0.0", CultureInfo.InvariantCulture)).Append(vbTab)
             Next
             unc.Append(vbLf)
@@ -37,8 +39,8 @@ Friend Module Harness
         Return file
     End Function
 
-    Private Function Melt(ByVal t As Double, ByVal tm As Double) As Double
-        Return 1 / (1 + Math.Exp((t - tm) / 0.6))
+    Private Function Melt(ByVal t As Double, ByVal tm As Double, Optional ByVal width As Double = 0.6) As Double
+        Return 1 / (1 + Math.Exp((t - tm) / width))
     End Function
 
     Function NewFolder() As String

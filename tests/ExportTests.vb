@@ -1,0 +1,67 @@
+Imports System.IO
+Imports Xunit
+
+Public Class ExportTests
+
+    Private Const Set1 As String = ":1:2:3:4:5:6:7:8:25:"
+    Private Const Set3 As String = ":9:10:11:12:13:14:15:16:"
+
+    ''' <summary>A .pla line as PlateSetUpSave writes it, with the given wells and temperature cutoff.</summary>
+    Friend Shared Function PlaLine(ByVal i As Integer, ByVal wells As String, ByVal colour As Color, ByVal cutoff As Single) As String
+        Return String.Join(vbTab, i, "Set " & (i + 1), wells, ":", ":", colour.ToArgb, 0.07, 10, cutoff, 5.7, _
+            "True:True:True:True:True:True:False:False:False:False:False:False", 2.5, 2.5) & vbCrLf
+    End Function
+
+    ''' <summary>The row of a report that starts with the well's name, split on tabs.</summary>
+    Private Shared Function Row(ByVal report As String, ByVal well As String) As String()
+        Return report.Split({vbCrLf}, StringSplitOptions.None).Single(Function(l) l.StartsWith(well & vbTab)).Split(CChar(vbTab))
+    End Function
+
+    ''' <summary>
+    ''' Job 16: the report of the current set has a row for each of its wells, named as on the
+    ''' plate; the wider melt of A4 is marked Out, the others Same.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrentSetReportNamesAndMarksEachWell()
+        Dim frm As Melting_Curve = LoadedMain()
+        Invoke(frm, "PlateSetUpOpen", PlaLine(0, Set1, Color.Blue, 0))
+        Answering(Sub() Invoke(frm, "GET_SET_Sets", False), "OK", "No")
+        SetField(frm, "tempPlate", CStr(GetField(frm, "strResultPlate")).ToUpper)
+        Dim g As Graphics = Nothing
+        Dim report As String = CStr(Invoke(frm, "Create_Set", Invoke(frm, "GetSetIndex"), True, g, Canvas(g)))
+        For Each well As String In {"A1", "B1", "C1", "D1", "E1", "F1", "G1", "H1"}
+            Assert.DoesNotContain("Out", String.Join(vbTab, Row(report, well)))
+            Assert.StartsWith("Same", Row(report, well)(25))
+        Next
+        Assert.Contains("Out", Row(report, "A4"))
+        Assert.StartsWith("Different at", Row(report, "A4")(25))
+    End Sub
+
+    ''' <summary>
+    ''' Job 20: each plate of the folder is run against the data beside it and reported in
+    ''' run1.unc-plate.xls, with the cutoffs of that plate and the wells named.
+    ''' </summary>
+    <Fact>
+    Public Sub BatchReportsEachPlateWithItsOwnCutoffs()
+        Dim dir As String = NewFolder()
+        WriteRun(dir)
+        File.WriteAllText(Path.Combine(dir, "p.pla"), PlaLine(0, Set1, Color.Blue, 0) & PlaLine(2, Set3, Color.Red, 0))
+        File.WriteAllText(Path.Combine(dir, "q.pla"), PlaLine(0, Set1, Color.Blue, 81) & PlaLine(2, Set3, Color.Red, 0))
+        Dim frm As Melting_Curve = NewMain()
+        Answering(Sub() Invoke(frm, "BatchJobs", dir), "OK")
+        Dim p As String = File.ReadAllText(Path.Combine(dir, "run1.unc-p.pla.xls"))
+        Dim q As String = File.ReadAllText(Path.Combine(dir, "run1.unc-q.pla.xls"))
+        For Each report As String In {p, q}
+            For Each well As String In {"A1", "B1", "C1", "D1", "E1", "F1", "G1", "H1", "A4", "A2", "H2"}
+                Assert.Equal(well, Row(report, well)(0))
+            Next
+        Next
+        Assert.StartsWith("Plate setup file " & vbTab & "p.pla" & vbTab & "Data file" & vbTab & "run1.unc" & vbCrLf, p)
+        Assert.StartsWith("Plate setup file " & vbTab & "q.pla" & vbTab & "Data file" & vbTab & "run1.unc" & vbCrLf, q)
+        ' q ignores the melt data below 81 degrees in set 1, so its primary peak moves up.
+        Assert.InRange(CSng(Row(p, "A1")(1)), 79.0!, 80.5!)
+        Assert.InRange(CSng(Row(q, "A1")(1)), 80.5!, 82.0!)
+        Assert.InRange(CSng(Row(q, "A2")(1)), 81.0!, 82.0!)
+    End Sub
+
+End Class
