@@ -163,7 +163,7 @@ Partial Public Class Melting_Curve
                 ' extension.
                 sfile = SunitFile.Substring(0, SunitFile.Length - 4) & ".tem"
                 If System.IO.File.Exists(sfile) = False Then
-                    MakeTempArray()
+                    B1Cancelled = True
                 End If
             Else
                 SunitFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.unc)|*.unc|Light scanner files (*.mlt)|*.mlt")

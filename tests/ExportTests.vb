@@ -38,8 +38,8 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Job 20: each plate of the folder is run against the data beside it and reported in
-    ''' run1.unc-plate.xls, with the cutoffs of that plate and the wells named.
+    ''' Job 20: each plate of the folder and of its subfolders is run against the data beside it
+    ''' and reported in run1.unc-plate.xls, with the cutoffs of that plate and the wells named.
     ''' </summary>
     <Fact>
     Public Sub BatchReportsEachPlateWithItsOwnCutoffs()
@@ -47,6 +47,10 @@ Public Class ExportTests
         WriteRun(dir)
         File.WriteAllText(Path.Combine(dir, "p.pla"), PlaLine(0, Set1, Color.Blue, 0) & PlaLine(2, Set3, Color.Red, 0))
         File.WriteAllText(Path.Combine(dir, "q.pla"), PlaLine(0, Set1, Color.Blue, 81) & PlaLine(2, Set3, Color.Red, 0))
+        ' A subfolder with its own plate, and data without a .tem: a 50 to 100 degree scale is made.
+        Dim subDir As String = Path.Combine(dir, "sub")
+        File.Delete(Path.ChangeExtension(WriteRun(subDir, "run2"), ".tem"))
+        File.Copy(Path.Combine(dir, "p.pla"), Path.Combine(subDir, "p.pla"))
         Dim frm As Melting_Curve = NewMain()
         Answering(Sub() Invoke(frm, "BatchJobs", dir), "OK")
         Dim p As String = File.ReadAllText(Path.Combine(dir, "run1.unc-p.pla.xls"))
@@ -62,6 +66,9 @@ Public Class ExportTests
         Assert.InRange(CSng(Row(p, "A1")(1)), 79.0!, 80.5!)
         Assert.InRange(CSng(Row(q, "A1")(1)), 80.5!, 82.0!)
         Assert.InRange(CSng(Row(q, "A2")(1)), 81.0!, 82.0!)
+        Dim r As String = File.ReadAllText(Path.Combine(subDir, "run2.unc-p.pla.xls"))
+        Assert.StartsWith("Plate setup file " & vbTab & "p.pla" & vbTab & "Data file" & vbTab & "run2.unc" & vbCrLf, r)
+        Assert.InRange(CSng(Row(r, "A1")(1)), 77.0!, 78.5!)
     End Sub
 
 End Class
