@@ -347,6 +347,7 @@ Partial Public Class Melting_Curve
         ' clear data
         ReDim yN(1)
         ReDim iy(95)
+        Array.Clear(sTF, 0, sTF.Length)
 
         Dim PeakFlag As Boolean
         Try
