@@ -21,4 +21,97 @@ Public Class AnalysisTests
         Assert.True(peaks(16) > peaks(0))
     End Sub
 
+    ''' <summary>The half-width after "+/-" of the primary peak's temperature in the set's report.</summary>
+    Private Shared Function PeakRange(ByVal frm As Melting_Curve) As Single
+        SetField(frm, "tempPlate", CStr(GetField(frm, "strResultPlate")).ToUpper)
+        Dim g As Graphics = Nothing
+        Dim report As String = CStr(Invoke(frm, "Create_Set", 0, True, g, Canvas(g)))
+        Return CSng(ExportTests.Row(report, "Median")(2).Replace("+/-", ""))
+    End Function
+
+    ''' <summary>
+    ''' Job 11: a temperature stringency preset sets the factor of the selected set and the menu
+    ''' caption, and a larger factor widens the set's ranges. Custom... asks through Input_Form,
+    ''' which stays open on a value out of its range and closes with OK on one inside it.
+    ''' </summary>
+    <Fact>
+    Public Sub StringencySetsTheFactorOfTheSelectedSet()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:26:27:28:29:30:31:32:", Color.Blue, 0))
+        Dim xy(,) As Single = CType(GetField(frm, "XYfactor"), Single(,))
+        Dim narrow As Single = PeakRange(frm)
+        CType(GetField(frm, "miT50"), MenuItem).PerformClick()
+        Assert.Equal(5.0!, xy(0, 0))
+        Assert.Equal("Temperature: 5", CType(GetField(frm, "miTemp"), MenuItem).Text)
+        Assert.True(PeakRange(frm) > narrow)
+
+        Dim steps As New List(Of Object)
+        Answering(Sub() CType(GetField(frm, "miTC"), MenuItem).PerformClick(),
+                  Sub(f As Form)
+                      If TypeOf f IsNot Input_Form Then
+                          Click(f, "OK")
+                          Return
+                      End If
+                      CType(GetField(f, "txtInput"), TextBox).Text = "50"
+                      Click(f, "OK")
+                      steps.Add(f.Visible)
+                      CType(GetField(f, "txtInput"), TextBox).Text = "3.7"
+                      Click(f, "OK")
+                      steps.Add(f.DialogResult)
+                      steps.Add(CType(f, Input_Form).ToSingle)
+                  End Sub)
+        Assert.Equal(New Object() {True, DialogResult.OK, 3.7!}, steps)
+        Assert.Equal(3.7!, xy(0, 0))
+        Assert.Equal("Temperature: 3.7", CType(GetField(frm, "miTemp"), MenuItem).Text)
+    End Sub
+
+    ''' <summary>
+    ''' Job 14: Standardise peak height > Secondary peak, answered Yes, reads the data again and
+    ''' scales each curve on its secondary peak; a curve with one peak keeps its primary at 570.
+    ''' </summary>
+    <Fact>
+    Public Sub SecondaryPeakStandardisesOnTheSecondary()
+        Dim frm As Melting_Curve = LoadedMain()
+        Dim sTF(,,) As Single = CType(GetField(frm, "sTF"), Single(,,))
+        Assert.Equal(570.0!, sTF(5, 1, 16), 1)
+        Assert.InRange(sTF(3, 1, 16), 100.0!, 500.0!)
+        Answering(Sub() CType(GetField(frm, "miSecondary"), MenuItem).PerformClick(), "Yes")
+        Assert.Equal(3, GetField(frm, "iPeak"))
+        sTF = CType(GetField(frm, "sTF"), Single(,,))
+        Assert.Equal(570.0!, sTF(3, 1, 16), 1)
+        Assert.True(sTF(5, 1, 16) > 600)
+        Assert.Equal(570.0!, sTF(5, 1, 0), 1)
+    End Sub
+
+    ''' <summary>
+    ''' Job 15: after Adjust dF/dT cut off, a left click on the graph sets the height cutoff of the
+    ''' selected set from the click's height and a right click the temperature cutoff from its
+    ''' place across; the peaks are found again with them.
+    ''' </summary>
+    <Fact>
+    Public Sub ClicksOnTheGraphSetTheCutoffs()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:", Color.Blue, 0))
+        Dim graph As PictureBox = CType(GetField(frm, "pbMeltCurve"), PictureBox)
+        Dim adjust As MenuItem = CType(GetField(frm, "midFdTCutOff"), MenuItem)
+        Dim cutoff(,) As Single = CType(GetField(frm, "SetSCutoff"), Single(,))
+        Dim sTF(,,) As Single = CType(GetField(frm, "sTF"), Single(,,))
+
+        adjust.PerformClick()
+        Invoke(graph, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, CInt(graph.Height * 0.95), 0))
+        Assert.InRange(cutoff(0, 1), 30.0!, 33.0!)
+        Assert.Equal(cutoff(0, 1), sTF(4, 1, 0))
+
+        adjust.PerformClick()
+        Invoke(graph, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, CInt(graph.Width * 0.6165), 10, 0))
+        Assert.InRange(cutoff(0, 0), 80.8!, 81.2!)
+        Assert.InRange(sTF(5, 0, 0), 80.5!, 82.0!)
+        Assert.False(CBool(GetField(frm, "bdFdTCutOff")))
+        ' A cutoff above every peak leaves the wells with none.
+        adjust.PerformClick()
+        Invoke(graph, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, graph.Width - 2, 10, 0))
+        Assert.Equal(0, CType(GetField(frm, "PeakCount"), Integer())(0))
+        Assert.Equal(0.0!, sTF(5, 0, 0))
+    End Sub
+
 End Class

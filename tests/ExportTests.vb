@@ -6,14 +6,8 @@ Public Class ExportTests
     Private Const Set1 As String = ":1:2:3:4:5:6:7:8:25:"
     Private Const Set3 As String = ":9:10:11:12:13:14:15:16:"
 
-    ''' <summary>A .pla line as PlateSetUpSave writes it, with the given wells and temperature cutoff.</summary>
-    Friend Shared Function PlaLine(ByVal i As Integer, ByVal wells As String, ByVal colour As Color, ByVal cutoff As Single) As String
-        Return String.Join(vbTab, i, "Set " & (i + 1), wells, ":", ":", colour.ToArgb, 0.07, 10, cutoff, 5.7, _
-            "True:True:True:True:True:True:False:False:False:False:False:False", 2.5, 2.5) & vbCrLf
-    End Function
-
     ''' <summary>The row of a report that starts with the well's name, split on tabs.</summary>
-    Private Shared Function Row(ByVal report As String, ByVal well As String) As String()
+    Friend Shared Function Row(ByVal report As String, ByVal well As String) As String()
         Return report.Split({vbCrLf}, StringSplitOptions.None).Single(Function(l) l.StartsWith(well & vbTab)).Split(CChar(vbTab))
     End Function
 
@@ -24,8 +18,7 @@ Public Class ExportTests
     <Fact>
     Public Sub CurrentSetReportNamesAndMarksEachWell()
         Dim frm As Melting_Curve = LoadedMain()
-        Invoke(frm, "PlateSetUpOpen", PlaLine(0, Set1, Color.Blue, 0))
-        Answering(Sub() Invoke(frm, "GET_SET_Sets", False), "OK", "No")
+        OpenPlate(frm, PlaLine(0, Set1, Color.Blue, 0))
         SetField(frm, "tempPlate", CStr(GetField(frm, "strResultPlate")).ToUpper)
         Dim g As Graphics = Nothing
         Dim report As String = CStr(Invoke(frm, "Create_Set", Invoke(frm, "GetSetIndex"), True, g, Canvas(g)))

@@ -15,8 +15,8 @@ Friend Module Harness
 
     ''' <summary>
     ''' Writes name.unc and name.tem into dir: 351 steps from 60 to 95 degrees. Wells 1-8 melt at
-    ''' 80, wells 9-16 at 82, wells 17-24 in two halves at 75 and 85, well 25 (A4) at 80 over a
-    ''' wider range, the others at 80.
+    ''' 80, wells 9-16 at 82, wells 17-24 a third at 75 and the rest at 85, well 25 (A4) at 80 over
+    ''' a wider range, wells 26-32 at 80 over ranges a little wider each, the others at 80.
     ''' </summary>
     Function WriteRun(ByVal dir As String, Optional ByVal name As String = "run1") As String
         Directory.CreateDirectory(dir)
@@ -27,8 +27,9 @@ Friend Module Harness
             For w As Integer = 1 To 96
                 Dim f As Double = Melt(t, 80)
                 If w > 8 And w <= 16 Then f = Melt(t, 82)
-                If w > 16 And w <= 24 Then f = (Melt(t, 75) + Melt(t, 85)) / 2
+                If w > 16 And w <= 24 Then f = 0.35 * Melt(t, 75) + 0.65 * Melt(t, 85)
                 If w = 25 Then f = Melt(t, 80, 1.5)
+                If w > 25 And w <= 32 Then f = Melt(t, 80, 0.6 + (w - 25) / 20)
                 unc.Append((2000 + w + 6000 * f - 10 * (t - 60)).ToString("0.0", CultureInfo.InvariantCulture)).Append(vbTab)
             Next
             unc.Append(vbLf)
@@ -57,7 +58,7 @@ Friend Module Harness
         Return frm
     End Function
 
-    ''' <summary>The main window loaded with the synthetic run, analysed as Batch does it.</summary>
+    ''' <summary>The main window with the synthetic run opened, past the file dialog.</summary>
     Function LoadedMain(Optional ByVal dir As String = Nothing) As Melting_Curve
         Dim frm As Melting_Curve = NewMain()
         SetField(frm, "DataFileName", WriteRun(If(dir, NewFolder())))
@@ -65,15 +66,34 @@ Friend Module Harness
         Return frm
     End Function
 
+    ''' <summary>A .pla line as PlateSetUpSave writes it, for set index i.</summary>
+    Function PlaLine(ByVal i As Integer, ByVal wells As String, ByVal colour As Color, ByVal cutoff As Single, _
+                     Optional ByVal blank As String = ":", Optional ByVal controls As String = ":") As String
+        Return String.Join(vbTab, i, "Set " & (i + 1), wells, blank, controls, colour.ToArgb, 0.07, 10, cutoff, 5.7, _
+            "True:True:True:True:True:True:False:False:False:False:False:False", 2.5, 2.5) & vbCrLf
+    End Function
+
+    ''' <summary>
+    ''' Opens plate text as File > Plate files > Open does past its file dialog: parsed, then shown
+    ''' in the plate setup (answered OK), and the data analysed again (answered Yes).
+    ''' </summary>
+    Sub OpenPlate(ByVal frm As Melting_Curve, ByVal text As String)
+        Invoke(frm, "PlateSetUpOpen", text)
+        Answering(Sub() Invoke(frm, "GET_SET_Sets", False), "OK", "Yes")
+    End Sub
+
+    ''' <summary>A private field, or the property that stands for a WithEvents field.</summary>
     Function GetField(ByVal obj As Object, ByVal name As String) As Object
-        Return obj.GetType.GetField(name, Members).GetValue(obj)
+        Dim f As FieldInfo = obj.GetType.GetField(name, Members)
+        If f Is Nothing Then Return obj.GetType.GetProperty(name, Members).GetValue(obj)
+        Return f.GetValue(obj)
     End Function
 
     Sub SetField(ByVal obj As Object, ByVal name As String, ByVal value As Object)
         obj.GetType.GetField(name, Members).SetValue(obj, value)
     End Sub
 
-    ''' <summary>Calls the private method of that name whose parameters take the arguments.</summary>
+    ''' <summary>Calls the method of that name, private or inherited, whose parameters take the arguments.</summary>
     Function Invoke(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         For Each m As MethodInfo In obj.GetType.GetMethods(Members)
             If m.Name <> name Then Continue For
@@ -95,7 +115,8 @@ Friend Module Harness
         Return btm
     End Function
 
-    Function CountColour(ByVal btm As Bitmap, ByVal c As Color) As Integer
+    Function CountColour(ByVal img As Image, ByVal c As Color) As Integer
+        Dim btm As New Bitmap(img)
         Dim n As Integer
         For x As Integer = 0 To btm.Width - 1
             For y As Integer = 0 To btm.Height - 1
@@ -111,23 +132,19 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Runs job while a Windows Forms timer hands the newest open modal form to answer. The answer
-    ''' runs after the tick, so a modal form that it opens in turn is answered too.
+    ''' Runs job while a Windows Forms timer hands each modal form that opens to answer, once. The
+    ''' answer runs after the tick, so a modal form that it opens in turn is answered too.
     ''' </summary>
     Sub Answering(ByVal job As Action, ByVal answer As Action(Of Form))
-        Dim busy As New List(Of Form)
+        Dim answered As New List(Of Form)
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
-                                   Dim top As Form = Nothing
                                    For Each f As Form In Application.OpenForms
-                                       If f.Modal And f.Visible Then top = f
+                                       If f.Modal And f.Visible And Not answered.Contains(f) Then
+                                           answered.Add(f)
+                                           f.BeginInvoke(Sub() answer(f))
+                                       End If
                                    Next
-                                   If top Is Nothing OrElse busy.Contains(top) Then Return
-                                   busy.Add(top)
-                                   top.BeginInvoke(Sub()
-                                                       answer(top)
-                                                       busy.Remove(top)
-                                                   End Sub)
                                End Sub
             t.Start()
             job()

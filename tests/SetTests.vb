@@ -1,0 +1,40 @@
+Imports Xunit
+
+Public Class SetTests
+
+    ''' <summary>
+    ''' Job 12: a new set from a control well takes the wells whose peaks and troughs lie in the
+    ''' ranges round the control's, records the control, and leaves the others in the old set.
+    ''' </summary>
+    <Fact>
+    Public Sub SetFromACurveTakesTheMatchingWells()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:17:", Color.Blue, 0))
+        Answering(Sub() Invoke(frm, "ProduceSet", 0, 0, 0.12!, 11.4!), "OK", "Yes")
+        Dim wells() As String = CType(GetField(frm, "SetsWells"), String())
+        Assert.Equal(":17:", wells(0))
+        Assert.Equal(":1:2:3:4:5:6:7:8:", wells(1))
+        Assert.Equal(":1:", CType(GetField(frm, "SetsControls"), String())(1))
+        Assert.Equal("Set 1 subset (1)", CType(GetField(frm, "SetsName"), String())(1))
+    End Sub
+
+    ''' <summary>
+    ''' Job 13: a box drawn round the secondary peaks of wells 17-24, answered Yes, makes a set of
+    ''' just those wells.
+    ''' </summary>
+    <Fact>
+    Public Sub SetFromABoxTakesTheWellsWithPeaksInIt()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:17:18:19:20:21:22:23:24:", Color.Blue, 0))
+        Dim sTF(,,) As Single = CType(GetField(frm, "sTF"), Single(,,))
+        ' Peaks are compared with each well's end of melt lined up on the set's median, here well 1's.
+        Dim centre As Single = sTF(3, 0, 16) - (sTF(6, 0, 16) - sTF(6, 0, 0))
+        Dim g As Graphics = Nothing
+        Dim btm As Bitmap = Canvas(g)
+        Answering(Sub() Invoke(frm, "CreatePeakSet", centre, sTF(3, 1, 16), 0.5!, 20.0!, g, btm), "Yes", "OK")
+        Dim wells() As String = CType(GetField(frm, "SetsWells"), String())
+        Assert.Equal(":1:2:3:4:5:6:7:8:", wells(0))
+        Assert.Equal(":17:18:19:20:21:22:23:24:", wells(1))
+    End Sub
+
+End Class
