@@ -11,25 +11,18 @@ Public Class FileAccessClass
     End Enum
 
     Public Shared Function FileString(ByVal Job As FileJob, ByVal Title As String, ByVal Filter As String) As String
-        Select Case Job
-            Case FileJob.Open
-                Using dlg As New OpenFileDialog
-                    dlg.Title = Title
-                    dlg.Filter = Filter
-                    If dlg.ShowDialog() = DialogResult.OK Then Return dlg.FileName
-                End Using
-            Case FileJob.SaveAs
-                Using dlg As New SaveFileDialog
-                    dlg.Title = Title
-                    dlg.Filter = Filter
-                    If dlg.ShowDialog() = DialogResult.OK Then Return dlg.FileName
-                End Using
-            Case FileJob.Directory
-                Using dlg As New FolderBrowserDialog
-                    dlg.Description = Title
-                    If dlg.ShowDialog() = DialogResult.OK Then Return dlg.SelectedPath
-                End Using
-        End Select
+        If Job = FileJob.Directory Then
+            Using dlg As New FolderBrowserDialog
+                dlg.Description = Title
+                If dlg.ShowDialog() = DialogResult.OK Then Return dlg.SelectedPath
+            End Using
+            Return "Cancel"
+        End If
+        Using dlg As FileDialog = If(Job = FileJob.Open, CType(New OpenFileDialog, FileDialog), New SaveFileDialog)
+            dlg.Title = Title
+            dlg.Filter = Filter
+            If dlg.ShowDialog() = DialogResult.OK Then Return dlg.FileName
+        End Using
         Return "Cancel"
     End Function
 
