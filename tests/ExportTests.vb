@@ -61,6 +61,7 @@ Public Class ExportTests
         Assert.InRange(CSng(Row(q, "A2")(1)), 81.0!, 82.0!)
         Dim r As String = File.ReadAllText(Path.Combine(subDir, "run2.unc-p.pla.xls"))
         Assert.StartsWith("Plate setup file " & vbTab & "p.pla" & vbTab & "Data file" & vbTab & "run2.unc" & vbCrLf, r)
+        ' On the made scale the peak that the .tem puts at 79.4 degrees reads about 77.7.
         Assert.InRange(CSng(Row(r, "A1")(1)), 77.0!, 78.5!)
     End Sub
 
