@@ -253,7 +253,6 @@ Partial Public Class Melting_Curve
             Array.Clear(iM, 0, 96)
             Array.Clear(ssY, 0, ssY.Length)
             Array.Clear(ssX, 0, ssY.Length)
-            Array.Clear(sTF, 0, sTF.Length)
             Array.Clear(SetBrightness, 0, SetBrightness.Length)
             ' Starts high so the first well's brightness always replaces it.
             GetFaintest = 100000
