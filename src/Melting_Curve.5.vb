@@ -20,16 +20,16 @@ Partial Public Class Melting_Curve
         PS.XY = XYfactor
         If NewPlate = False Then
             'sets current values from the current analysis
-            PS.SetsName = SetsName
-            PS.SetsBlank = SetsBlank
-            PS.SetsColour = SetsColour
-            PS.SetsWells = SetsWells
-            PS.SetsControl = SetsControls
-            PS.SetsWellName = SetsWellName
+            PS.SetsName = SetsName.Clone
+            PS.SetsBlank = SetsBlank.Clone
+            PS.SetsColour = SetsColour.Clone
+            PS.SetsWells = SetsWells.Clone
+            PS.SetsControl = SetsControls.Clone
+            PS.SetsWellName = SetsWellName.Clone
             PS.setsPlateName = PlateFileName
-            PS.SetsDeviation = SetsDeviation
-            PS.SetsCutOff = SetSCutoff
-            PS.SetsAnalysis = SetsAnalyse
+            PS.SetsDeviation = SetsDeviation.Clone
+            PS.SetsCutOff = SetSCutoff.Clone
+            PS.SetsAnalysis = SetsAnalyse.Clone
         Else
             'set to new parameters, (from scratch!!)
             Dim SN(95), SB(95), SW(95), SCT(95), SWN(95) As String
