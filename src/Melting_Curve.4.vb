@@ -199,6 +199,8 @@ Partial Public Class Melting_Curve
         btnDraw.Enabled = False
         btnStats.Enabled = False
 
+        cboSets.Items.Clear()
+        cboSets.Text = ""
         For i As Integer = 0 To 95
             SetsName(i) = "Set " & CStr(i + 1).ToString
             SetsColour(i) = BackColor
