@@ -720,6 +720,7 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub cboSets_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSets.SelectedIndexChanged
+        iTick = -1
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         Dim gx As Graphics = Graphics.FromImage(btm)
         Select Case What_to_draw
