@@ -741,6 +741,8 @@ Partial Public Class Melting_Curve
 
     Private Sub pbMeltCurve_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMeltCurve.MouseDown
         If bSelectJob Then
+            btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
+            g = Graphics.FromImage(btm)
             Select Case What_to_draw
                 ' A click on the raw view switches to the normalised view before the selection
                 ' starts, and the later set and peak actions follow that mode.
