@@ -246,7 +246,7 @@ Partial Public Class Melting_Curve
         Dim strData As String
         Dim g As Graphics
         Dim Message As String = ""
-        btm = New Bitmap(1, 1, Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim btm As New Bitmap(1, 1, Drawing.Imaging.PixelFormat.Format32bppArgb)
         g = Graphics.FromImage(btm)
 
         tempPlate = strResultPlate.ToUpper
@@ -443,7 +443,7 @@ Partial Public Class Melting_Curve
 #Region " Batch Functions "
     Private Sub BatchJobs(ByVal strDir As String)
         Try
-            btm = New Bitmap(1, 1, Imaging.PixelFormat.Format32bppArgb)
+            Dim btm As New Bitmap(1, 1, Imaging.PixelFormat.Format32bppArgb)
             Dim g As Graphics = Graphics.FromImage(btm)
             Dim F_Filess() As String = Directory.GetFiles(strDir, "*.unc")
             Dim F_FilesP() As String = Directory.GetFiles(strDir, "*.pla")
@@ -517,7 +517,7 @@ Partial Public Class Melting_Curve
         Dim strFile As String
         Dim g As Graphics
         Dim Message As String = ""
-        btm = New Bitmap(1, 1, Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim btm As New Bitmap(1, 1, Drawing.Imaging.PixelFormat.Format32bppArgb)
         g = Graphics.FromImage(btm)
 
         tempPlate = strResultPlate.ToUpper
