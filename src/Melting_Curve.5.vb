@@ -358,7 +358,7 @@ Partial Public Class Melting_Curve
                 For h = 0 To 95
                     'get cut offs!
                     yN = Get_Cutoff_Individual(h)
-                    dM = 1000
+                    dM = Single.MaxValue
                     Sf = 0
                     PeakFlag = True
                     m = 1
@@ -446,7 +446,7 @@ Partial Public Class Melting_Curve
                                                 End If
                                                 m = m + 1
                                             End If
-                                            dM = 1000
+                                            dM = Single.MaxValue
                                         Else
                                             incs = incs + 1
                                         End If
