@@ -21,6 +21,19 @@ Public Class AnalysisTests
         Assert.True(peaks(16) > peaks(0))
     End Sub
 
+    ''' <summary>Job 21: File > Exit fades the window out and closes it.</summary>
+    <Fact>
+    Public Sub ExitFadesOutAndCloses()
+        Dim frm As Melting_Curve = NewMain()
+        Dim closed As Boolean
+        AddHandler frm.FormClosed, Sub() closed = True
+        ' Close sends its close message only to a window that has a handle.
+        Assert.NotEqual(IntPtr.Zero, frm.Handle)
+        CType(GetField(frm, "mmExit"), MenuItem).PerformClick()
+        Assert.True(closed)
+        Assert.Equal(0.01, frm.Opacity, 2)
+    End Sub
+
     ''' <summary>The half-width after "+/-" of the primary peak's temperature in the set's report.</summary>
     Private Shared Function PeakRange(ByVal frm As Melting_Curve) As Single
         SetField(frm, "tempPlate", CStr(GetField(frm, "strResultPlate")).ToUpper)
@@ -81,6 +94,14 @@ Public Class AnalysisTests
         Assert.Equal(570.0!, sTF(3, 1, 16), 1)
         Assert.True(sTF(5, 1, 16) > 600)
         Assert.Equal(570.0!, sTF(5, 1, 0), 1)
+        ' Their primaries now stand above 1000, and a reanalysis finds the same peaks again.
+        Assert.True(sTF(5, 1, 16) > 1000)
+        OpenPlate(frm, PlaLine(0, ":17:18:19:20:21:22:23:24:", Color.Blue, 0))
+        sTF = CType(GetField(frm, "sTF"), Single(,,))
+        For w As Integer = 16 To 23
+            Assert.InRange(sTF(5, 0, w), 84.0!, 85.5!)
+            Assert.InRange(sTF(3, 0, w), 74.0!, 75.5!)
+        Next
     End Sub
 
     ''' <summary>

@@ -11,23 +11,66 @@ Public Class ExportTests
         Return report.Split({vbCrLf}, StringSplitOptions.None).Single(Function(l) l.StartsWith(well & vbTab)).Split(CChar(vbTab))
     End Function
 
+    ''' <summary>Clicks the menu item of the main window and answers the file dialog it shows with file.</summary>
+    Private Shared Sub ExportTo(ByVal frm As Melting_Curve, ByVal item As String, ByVal file As String)
+        Answering(Sub() CType(GetField(frm, item), MenuItem).PerformClick(), Sub(f As Form) AnswerFile(f, file))
+    End Sub
+
     ''' <summary>
-    ''' Job 16: the report of the current set has a row for each of its wells, named as on the
-    ''' plate; the wider melt of A4 is marked Out, the others Same.
+    ''' Job 16: Export > Current set to file writes a report of the set with a row for each of its
+    ''' wells, named as on the plate; the wider melt of A4 is marked Out, the others Same.
     ''' </summary>
     <Fact>
     Public Sub CurrentSetReportNamesAndMarksEachWell()
-        Dim frm As Melting_Curve = LoadedMain()
+        Dim dir As String = NewFolder()
+        Dim frm As Melting_Curve = LoadedMain(dir)
         OpenPlate(frm, PlaLine(0, Set1, Color.Blue, 0))
-        SetField(frm, "tempPlate", CStr(GetField(frm, "strResultPlate")).ToUpper)
-        Dim g As Graphics = Nothing
-        Dim report As String = CStr(Invoke(frm, "Create_Set", Invoke(frm, "GetSetIndex"), True, g, Canvas(g)))
+        ExportTo(frm, "mmCurrentFile", Path.Combine(dir, "set.xls"))
+        Dim report As String = File.ReadAllText(Path.Combine(dir, "set.xls"))
         For Each well As String In {"A1", "B1", "C1", "D1", "E1", "F1", "G1", "H1"}
             Assert.DoesNotContain("Out", String.Join(vbTab, Row(report, well)))
             Assert.StartsWith("Same", Row(report, well)(25))
         Next
         Assert.Contains("Out", Row(report, "A4"))
         Assert.StartsWith("Different at", Row(report, "A4")(25))
+    End Sub
+
+    ''' <summary>
+    ''' Job 17: Export > All sets to file writes the file names, the Summary and a report of each
+    ''' set in the combo, here sets 1 and 3, with their wells named.
+    ''' </summary>
+    <Fact>
+    Public Sub AllSetsFileReportsEachSet()
+        Dim dir As String = NewFolder()
+        Dim frm As Melting_Curve = LoadedMain(dir)
+        OpenPlate(frm, PlaLine(0, Set1, Color.Blue, 0) & PlaLine(2, Set3, Color.Red, 0))
+        SetField(frm, "PlateFileName", Path.Combine(dir, "p.pla"))
+        ExportTo(frm, "mmAllFile", Path.Combine(dir, "all.xls"))
+        Dim report As String = File.ReadAllText(Path.Combine(dir, "all.xls"))
+        Assert.StartsWith("Plate setup file " & vbTab & "p.pla" & vbTab & "Data file" & vbTab & "run1.unc" & vbCrLf & vbCrLf & "Summary" & vbCrLf, report)
+        Assert.Contains(vbCrLf & "Set1" & vbTab & "Set 1" & vbTab, report)
+        Assert.Contains(vbCrLf & "Set3" & vbTab & "Set 3" & vbTab, report)
+        For Each well As String In {"A1", "H1", "A4", "A2", "H2"}
+            Assert.Equal(well, Row(report, well)(0))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Job 18: Save curve image... saves the graph as drawn, 994 x 633 in the set's colour, even
+    ''' after Export > Current set to file has made its report (here cancelled at the dialog).
+    ''' </summary>
+    <Fact>
+    Public Sub CurveImageIsTheGraphAfterAnExport()
+        Dim dir As String = NewFolder()
+        Dim frm As Melting_Curve = LoadedMain(dir)
+        OpenPlate(frm, PlaLine(0, Set1, Color.Blue, 0))
+        Invoke(GetField(frm, "btnDraw"), "OnClick", EventArgs.Empty)
+        Answering(Sub() CType(GetField(frm, "mmCurrentFile"), MenuItem).PerformClick(), "Cancel")
+        ExportTo(frm, "miSaveImage", Path.Combine(dir, "curve.bmp"))
+        Using img As New Bitmap(Path.Combine(dir, "curve.bmp"))
+            Assert.Equal(New Size(994, 633), img.Size)
+            Assert.True(CountColour(img, Color.Blue) > 500)
+        End Using
     End Sub
 
     ''' <summary>

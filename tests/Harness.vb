@@ -15,7 +15,7 @@ Friend Module Harness
 
     ''' <summary>
     ''' Writes name.unc and name.tem into dir: 351 steps from 60 to 95 degrees. Wells 1-8 melt at
-    ''' 80, wells 9-16 at 82, wells 17-24 a third at 75 and the rest at 85, well 25 (A4) at 80 over
+    ''' 80, wells 9-16 at 82, wells 17-24 a fifth at 75 and the rest at 85, well 25 (A4) at 80 over
     ''' a wider range, wells 26-32 at 80 over ranges a little wider each, the others at 80.
     ''' </summary>
     Function WriteRun(ByVal dir As String, Optional ByVal name As String = "run1") As String
@@ -27,7 +27,7 @@ Friend Module Harness
             For w As Integer = 1 To 96
                 Dim f As Double = Melt(t, 80)
                 If w > 8 And w <= 16 Then f = Melt(t, 82)
-                If w > 16 And w <= 24 Then f = 0.35 * Melt(t, 75) + 0.65 * Melt(t, 85)
+                If w > 16 And w <= 24 Then f = 0.2 * Melt(t, 75) + 0.8 * Melt(t, 85)
                 If w = 25 Then f = Melt(t, 80, 1.5)
                 If w > 25 And w <= 32 Then f = Melt(t, 80, 0.6 + (w - 25) / 20)
                 unc.Append((2000 + w + 6000 * f - 10 * (t - 60)).ToString("0.0", CultureInfo.InvariantCulture)).Append(vbTab)
@@ -162,6 +162,24 @@ Friend Module Harness
             End If
         Next
         Return False
+    End Function
+
+    ''' <summary>
+    ''' Answers Mono's file dialog with file: its file-name box is the ComboBox (DropDown style)
+    ''' beside the "File name:" label; then its Save or Open button is clicked.
+    ''' </summary>
+    Sub AnswerFile(ByVal dialog As Form, ByVal file As String)
+        FileNameBox(dialog).Text = file
+        Click(dialog, "Save", "Open")
+    End Sub
+
+    Private Function FileNameBox(ByVal parent As Control) As ComboBox
+        For Each c As Control In parent.Controls
+            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return CType(c, ComboBox)
+            Dim inner As ComboBox = FileNameBox(c)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
     End Function
 
     Private Function Find(ByVal parent As Control, ByVal name As String) As Button

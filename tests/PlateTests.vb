@@ -37,7 +37,33 @@ Public Class PlateTests
         Assert.Equal({"Set 3"}, CType(GetField(frm, "cboSets"), ComboBox).Items.Cast(Of String))
     End Sub
 
-    ''' <summary>Job 4: Plate setup > Clear empties every set and the plate file name and disables the views.</summary>
+    ''' <summary>
+    ''' Job 3: Plate setup > View edits copies of the sets, so a new name and a new well (C5 = 35)
+    ''' are dropped with Cancel.
+    ''' </summary>
+    <Fact>
+    Public Sub ViewThenCancelKeepsThePlate()
+        Dim frm As Melting_Curve = NewMain()
+        Invoke(frm, "PlateSetUpOpen", PlaLine(0, ":1:2:", Color.Blue, 0))
+        Dim edited As String = Nothing
+        Answering(Sub() CType(GetField(frm, "mmPView"), MenuItem).PerformClick(),
+                  Sub(f As Form)
+                      CType(GetField(f, "txtName"), TextBox).Text = "AlphaX"
+                      Invoke(GetField(f, "txtName"), "OnLostFocus", EventArgs.Empty)
+                      CType(GetField(f, "btnC5"), Button).PerformClick()
+                      edited = CType(f, Plate_setup).SetsName(0) & CType(f, Plate_setup).SetsWells(0)
+                      Click(f, "Cancel")
+                  End Sub)
+        Assert.Equal("AlphaX:1:2:35:", edited)
+        Assert.Equal("Set 1", CType(GetField(frm, "SetsName"), String())(0))
+        Assert.Equal(":1:2:", CType(GetField(frm, "SetsWells"), String())(0))
+    End Sub
+
+    ''' <summary>
+    ''' Job 4: Plate setup > Clear empties every set and the plate file name and disables the views.
+    ''' It empties the set combo too, so Previous, Next and Export > Current set (cancelled at its
+    ''' dialog) reach none of the emptied sets, whose default names the plate used.
+    ''' </summary>
     <Fact>
     Public Sub ClearEmptiesThePlate()
         Dim frm As Melting_Curve = LoadedMain()
@@ -52,6 +78,10 @@ Public Class PlateTests
         For Each name As String In {"btnStats", "btnAdjust", "btnDraw", "cboSets"}
             Assert.False(CType(GetField(frm, name), Control).Enabled, name)
         Next
+        Assert.Equal("", CType(GetField(frm, "cboSets"), ComboBox).Text)
+        Invoke(GetField(frm, "BtnPrevious"), "OnClick", EventArgs.Empty)
+        Invoke(GetField(frm, "btnNext"), "OnClick", EventArgs.Empty)
+        Answering(Sub() CType(GetField(frm, "mmCurrentFile"), MenuItem).PerformClick(), "Cancel")
     End Sub
 
     ''' <summary>

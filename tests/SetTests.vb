@@ -19,6 +19,41 @@ Public Class SetTests
     End Sub
 
     ''' <summary>
+    ''' Jobs 12 and 9: choosing another set drops the highlight (here the 16th well of set 1), so
+    ''' Selected curve... makes no set from a position in the old set.
+    ''' </summary>
+    <Fact>
+    Public Sub SetFromACurveNeedsAHighlightInTheChosenSet()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:17:18:19:20:21:22:23:24:", Color.Blue, 0) & PlaLine(1, ":9:10:11:12:13:14:15:16:", Color.Red, 0))
+        For i As Integer = 1 To 16
+            Invoke(GetField(frm, "btnNext"), "OnClick", EventArgs.Empty)
+        Next
+        Assert.Equal(15, GetField(frm, "iTick"))
+        CType(GetField(frm, "cboSets"), ComboBox).SelectedIndex = 1
+        Answering(Sub() CType(GetField(frm, "miCreateSet"), MenuItem).PerformClick(), "OK", "Yes")
+        Dim wells() As String = CType(GetField(frm, "SetsWells"), String())
+        Assert.Equal(":9:10:11:12:13:14:15:16:", wells(1))
+        Assert.Equal(":", wells(2))
+    End Sub
+
+    ''' <summary>
+    ''' Job 13: after Selected peaks..., a press and a drag on the Peaks view draw the box on a copy
+    ''' of the graph, with no click on the graph before.
+    ''' </summary>
+    <Fact>
+    Public Sub BoxIsDrawnFromTheFirstPress()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:", Color.Blue, 0))
+        Invoke(GetField(frm, "btnStats"), "OnClick", EventArgs.Empty)
+        CType(GetField(frm, "miPeaks"), MenuItem).PerformClick()
+        Dim graph As PictureBox = CType(GetField(frm, "pbMeltCurve"), PictureBox)
+        Invoke(graph, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+        Invoke(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 200, 150, 0))
+        Assert.True(CountColour(graph.Image, Color.Red) > CountColour(CType(GetField(frm, "btm"), Bitmap), Color.Red) + 100)
+    End Sub
+
+    ''' <summary>
     ''' Job 13: a box drawn round the secondary peaks of wells 17-24, answered Yes, makes a set of
     ''' just those wells.
     ''' </summary>
