@@ -138,13 +138,26 @@ Public Class Input_Form
                     MsgBox("You entered a number out of the required range" & vbCrLf & "(" & _
                     CSng(dmin) & " - " & CSng(dmax) & ")", MsgBoxStyle.Information, "Input Error")
                 End Try
+            Case Value_Type.tDouble
+                Try
+                    Dim i As Double = CDbl(txtInput.Text.Trim)
+                    If i < dmin Or i > dmax Then
+                        Throw New Exception("Range")
+                    End If
+                    sValue = i.ToString
+                    Me.DialogResult = DialogResult.OK
+                    Me.Close()
+                Catch ex As Exception
+                    MsgBox("You entered a number out of the required range" & vbCrLf & "(" & _
+                    dmin & " - " & dmax & ")", MsgBoxStyle.Information, "Input Error")
+                End Try
             Case Value_Type.tString
                 Try
                     Dim i As Integer = txtInput.Text.Trim.Length
                     sValue = txtInput.Text.Trim
-                    ' The lower bound is always 1, so empty or all-space text is rejected; dmin
-                    ' only appears in the message.
-                    If i < 1 Or i > dmax Then
+                    ' The lower bound is dmin, and never below 1, so empty or all-space text is
+                    ' rejected.
+                    If i < 1 Or i < dmin Or i > dmax Then
                         Throw New Exception("Range")
                     End If
                     Me.DialogResult = DialogResult.OK
@@ -156,10 +169,13 @@ Public Class Input_Form
 
             Case Value_Type.email
                 Try
+                    ' MailAddress throws on text that is not an address.
+                    Dim address As New System.Net.Mail.MailAddress(txtInput.Text.Trim)
+                    sValue = txtInput.Text.Trim
                     Me.DialogResult = DialogResult.OK
                     Me.Close()
                 Catch ex As Exception
-
+                    MsgBox("The text is not an e-mail address", MsgBoxStyle.Information, "Input Error")
                 End Try
         End Select
     End Sub

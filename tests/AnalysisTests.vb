@@ -76,7 +76,20 @@ Public Class AnalysisTests
         Assert.Equal(New Object() {True, DialogResult.OK, 3.7!}, steps)
         Assert.Equal(3.7!, xy(0, 0))
         Assert.Equal("Temperature: 3.7", CType(GetField(frm, "miTemp"), MenuItem).Text)
+
+        ' Input_Form takes a double in its range, an e-mail address, and text no shorter than its minimum.
+        Assert.Equal(2.5, Typed(New Input_Form("d", "1", "d", 10, 0.1, Input_Form.Value_Type.tDouble), "2.5").ToDouble)
+        Assert.Equal("a@b.org", Typed(New Input_Form("e", "", "e", 0, 0, Input_Form.Value_Type.email), "a@b.org").TextToString)
+        Assert.Equal(DialogResult.None, Typed(New Input_Form("e", "", "e", 0, 0, Input_Form.Value_Type.email), "ab").DialogResult)
+        Assert.Equal(DialogResult.None, Typed(New Input_Form("t", "", 10, 3, "t"), "ab").DialogResult)
     End Sub
+
+    ''' <summary>Types text into the Input_Form and presses OK, answering its error box.</summary>
+    Private Shared Function Typed(ByVal f As Input_Form, ByVal text As String) As Input_Form
+        CType(GetField(f, "txtInput"), TextBox).Text = text
+        Answering(Sub() Invoke(GetField(f, "OK_Button"), "OnClick", EventArgs.Empty), "OK")
+        Return f
+    End Function
 
     ''' <summary>
     ''' Job 14: Standardise peak height > Secondary peak, answered Yes, reads the data again and
