@@ -286,7 +286,8 @@ Partial Public Class Plate_setup
                 ' which is why empty boxes were set to "0" above; converting "" to Single fails.
                 SetsControl(n) += BtnTag2
                 SetsDeviation(n, 0) = txtX.Text.ToString
-                SetsDeviation(n, 1) = txtY.Text.ToString
+                ' The dF/dT deviation is typed as shown, in percent, and stored scaled by 570/100.
+                SetsDeviation(n, 1) = CSng(txtY.Text.ToString) * 570 / 100
                 SetsWells(n) += BtnTag & ":"
             End If
 
@@ -356,6 +357,9 @@ Partial Public Class Plate_setup
         ' For each set, its wells are painted first, then its blank, then its controls. This way a
         ' blank's white text and a control's red text replace the black text of the well pass.
         For i = 0 To 95
+            ' Names of a blank or controls no longer in the set are dropped.
+            BlankNames(i) = ""
+            ControlNames(i) = ""
             'Assign colour to well (with text in black)
             If SetsWells(i).Length <> 1 Then
                 For Each obj In Me.Controls
@@ -557,13 +561,16 @@ Partial Public Class Plate_setup
                 brush.Color = obj.ForeColor
                 ' Three-character labels start 3 pixels further left than shorter ones.
                 If obj.Text.Length = 3 Then
-                    gfx.DrawString(obj.Text, font, Brushes.Brown, obj.Left - 4, obj.Top - 11)
+                    gfx.DrawString(obj.Text, font, brush, obj.Left - 4, obj.Top - 11)
                 Else
-                    gfx.DrawString(obj.Text, font, Brushes.Brown, obj.Left - 1, obj.Top - 11)
+                    gfx.DrawString(obj.Text, font, brush, obj.Left - 1, obj.Top - 11)
                 End If
             End If
         Next
         ' The image format is not taken from the file name's extension.
         bmp.Save(File_Name)
+        brush.Dispose()
+        gfx.Dispose()
+        bmp.Dispose()
     End Sub
 End Class

@@ -27,11 +27,16 @@ Public Class PlateTests
                       steps.Add(ps.SetsWells(2))
                       CType(GetField(ps, "chkBlank"), CheckBox).Checked = True
                       CType(GetField(ps, "btnB1"), Button).PerformClick()
+                      ' A control's dF/dT deviation is typed in percent, as it is shown.
+                      CType(GetField(ps, "chkControl"), CheckBox).Checked = True
+                      CType(GetField(ps, "txtY"), TextBox).Text = "10"
+                      CType(GetField(ps, "btnC1"), Button).PerformClick()
                       Click(ps, "OK")
                   End Sub)
         Assert.Equal({":1:", ":", ":10:11:12:13:14:15:16:"}, steps)
-        Assert.Equal(":10:11:12:13:14:15:16:", CType(GetField(frm, "SetsWells"), String())(2))
+        Assert.Equal(":10:11:12:13:14:15:16:3:", CType(GetField(frm, "SetsWells"), String())(2))
         Assert.Equal(":2:", CType(GetField(frm, "SetsBlank"), String())(2))
+        Assert.Equal(57.0!, CType(GetField(frm, "SetsDeviation"), Single(,))(2, 1))
         Dim names() As String = CType(GetField(frm, "SetsWellName"), String())
         Assert.Equal({"A1", "B1", "A2", "H12"}, {names(0), names(1), names(8), names(95)})
         Assert.Equal({"Set 3"}, CType(GetField(frm, "cboSets"), ComboBox).Items.Cast(Of String))
@@ -127,7 +132,10 @@ Public Class PlateTests
         Assert.Equal({4.0!, 4.0!}, {xy2(7, 0), xy2(7, 1)})
     End Sub
 
-    ''' <summary>Job 19: the plate image paints each well of a set in the set's colour.</summary>
+    ''' <summary>
+    ''' Job 19: the plate image paints each well of a set in the set's colour, and writes each
+    ''' well's name in the well's own text colour.
+    ''' </summary>
     <Fact>
     Public Sub PlateImageColoursTheWellsOfASet()
         Dim ps As New Plate_setup
@@ -136,6 +144,7 @@ Public Class PlateTests
         ps.SetsBlank = CType(empty.Clone, String())
         ps.SetsControl = CType(empty.Clone, String())
         ps.SetsWells(4) = ":1:"
+        ps.SetsBlank(4) = ":9:"
         ps.SetsColour(4) = Color.FromArgb(255, 200, 20, 120)
         Dim dir As String = NewFolder()
         Directory.CreateDirectory(dir)
@@ -145,6 +154,7 @@ Public Class PlateTests
             ' A1 sits at the top left of the plate, B1 below it.
             Assert.Equal(Color.FromArgb(255, 200, 20, 120).ToArgb, img.GetPixel(38, 30).ToArgb)
             Assert.NotEqual(Color.FromArgb(255, 200, 20, 120).ToArgb, img.GetPixel(38, 62).ToArgb)
+            Assert.Equal(0, CountColour(img, Color.Brown))
         End Using
     End Sub
 
