@@ -702,7 +702,11 @@ Partial Public Class Melting_Curve
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         Dim gx As Graphics = Graphics.FromImage(btm)
         Draw(gx, btm)
+        gx.Dispose()
+        ' The image shown before is disposed once it is replaced.
+        Dim shown As Image = pbMeltCurve.Image
         pbMeltCurve.Image = btm
+        If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
         What_to_draw = Function_To_Do.Analysis
     End Sub
 
@@ -711,7 +715,10 @@ Partial Public Class Melting_Curve
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         Dim gx As Graphics = Graphics.FromImage(btm)
         Create_Set(GetSetIndex, False, gx, btm)
+        gx.Dispose()
+        Dim shown As Image = pbMeltCurve.Image
         pbMeltCurve.Image = btm
+        If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
         What_to_draw = Function_To_Do.Stats
     End Sub
 
@@ -721,6 +728,7 @@ Partial Public Class Melting_Curve
 
     Private Sub cboSets_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSets.SelectedIndexChanged
         iTick = -1
+        Dim shown As Image = pbMeltCurve.Image
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         Dim gx As Graphics = Graphics.FromImage(btm)
         Select Case What_to_draw
@@ -733,6 +741,9 @@ Partial Public Class Melting_Curve
                 Create_Set(GetSetIndex, False, gx, btm)
                 pbMeltCurve.Image = btm
         End Select
+        gx.Dispose()
+        ' The image shown before is disposed once it is replaced.
+        If shown IsNot Nothing AndAlso shown IsNot pbMeltCurve.Image Then shown.Dispose()
         ' The stringency menus are refreshed after the redraw to show the values of the newly
         ' selected set.
         Dim Index As Integer = GetSetIndex()
@@ -793,11 +804,15 @@ Partial Public Class Melting_Curve
                 ydown = iey
             End If
             ' The rectangle is drawn on a copy, so btm stays unmarked and each move redraws from
-            ' the clean image instead of piling up old rectangles.
+            ' the clean image instead of piling up old rectangles. The copy shown before is
+            ' disposed once it is replaced; btm itself is kept.
             Dim b As Bitmap = btm.Clone
             Dim gb As Graphics = Graphics.FromImage(b)
             gb.DrawRectangle(Pens.Red, xleft, yup, xright - xleft, ydown - yup)
+            gb.Dispose()
+            Dim shown As Image = pbMeltCurve.Image
             pbMeltCurve.Image = b
+            If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
         End If
     End Sub
 

@@ -6,11 +6,12 @@ Partial Public Class Melting_Curve
 #Region " Mouse code"
     Private Sub pbMeltCurve_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMeltCurve.MouseUp
         btm = New Bitmap(994, 633, Drawing.Imaging.PixelFormat.Format32bppArgb)
+        If g IsNot Nothing Then g.Dispose()
         g = Graphics.FromImage(btm)
 
-        ' With fewer than ten temperature points nothing is done. Later steps read Temperature(1)
-        ' and the point ten below the upper bound.
-        If Temperature.Length < 10 Then Exit Sub
+        ' With fewer than eleven temperature points nothing is done. Later steps read
+        ' Temperature(1) and the point ten below the upper bound.
+        If Temperature.Length < 11 Then Exit Sub
 
         If bdFdTCutOff = True Then
             Try
@@ -51,7 +52,7 @@ Partial Public Class Melting_Curve
                         btnAdjust.Focus()
                 End Select
             Catch ex As Exception
-
+                MsgBox("Could not apply the cut off: " & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
             End Try
             ' Returning here skips the view cycling and the corner reset at the end.
             Exit Sub
@@ -303,16 +304,17 @@ Partial Public Class Melting_Curve
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         Dim g As Graphics = Graphics.FromImage(btm)
 
-        Dim frm As New frmMultiSet(SetsName)
-        If frm.ShowDialog = Windows.Forms.DialogResult.Yes Then
-            For Each strS As String In frm.SetsName
-                ' Draw returns the bitmap, and each chosen set is drawn over the previous ones.
-                btm = Draw(g, btm, GetSetIndex(strS))
-            Next
-            pbMeltCurve.Image = CType(btm, System.Drawing.Image)
-        Else
-            Exit Sub
-        End If
+        Using frm As New frmMultiSet(SetsName)
+            If frm.ShowDialog = Windows.Forms.DialogResult.Yes Then
+                For Each strS As String In frm.SetsName
+                    ' Draw returns the bitmap, and each chosen set is drawn over the previous ones.
+                    btm = Draw(g, btm, GetSetIndex(strS))
+                Next
+                pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+            Else
+                Exit Sub
+            End If
+        End Using
 
     End Sub
 
@@ -381,7 +383,7 @@ Partial Public Class Melting_Curve
                 MRun(True)
                 Draw()
             Catch ex As Exception
-
+                MsgBox("Could not re-enter the data: " & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
             End Try
 
         End If
@@ -488,6 +490,7 @@ Partial Public Class Melting_Curve
                             MsgBox("Could not write to file: " & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
                         End Try
                     Catch ex As Exception
+                        MsgBox("Could not analyse " & FFile & " with " & PFile & ": " & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
                     End Try
                 Next
             Next

@@ -178,13 +178,13 @@ Partial Public Class Melting_Curve
                 If System.IO.File.Exists(sfile) Then
                     If MsgBox("Do you want to use this file for your temperature data?" & vbCrLf & sfile, vbYesNo, "temeperature file") = vbNo Then
                         sfile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.tem)|*.tem")
-                        If sfile = "Cancel" Or SunitFile = "" Then
+                        If sfile = "Cancel" Or sfile = "" Then
                             B1Cancelled = True
                         End If
                     End If
                 Else
                     sfile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner TEM file.", "Light scanner files (*.tem)|*.tem")
-                    If sfile = "Cancel" Or SunitFile = "" Then
+                    If sfile = "Cancel" Or sfile = "" Then
                         B1Cancelled = True
                     End If
                 End If
@@ -298,7 +298,7 @@ Partial Public Class Melting_Curve
                 For j = 0 To Hi - 7
                     ' Seven-sample difference of the smoothed curve, positive where fluorescence
                     ' falls as the index rises.
-                    MeltData(j, i) = (MeltData(j, i) - MeltData(j + 7, i)) / (Temperature(i + 7) - Temperature(i))
+                    MeltData(j, i) = (MeltData(j, i) - MeltData(j + 7, i)) / (Temperature(j + 7) - Temperature(j))
                     If iM(i) < MeltData(j, i) Then
                         iM(i) = MeltData(j, i)
                     End If
@@ -316,6 +316,9 @@ Partial Public Class Melting_Curve
             Next
             Get_Points(bSilent, True)
         Catch Ex2 As Exception
+            ' A silent run (batch, change of reference peak) leaves the message to its caller.
+            If bSilent Then Throw
+            MsgBox("Could not read the data: " & ControlChars.NewLine & Ex2.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
     Private Sub MakeTempArray()
@@ -638,7 +641,7 @@ Partial Public Class Melting_Curve
             dPrev = Math.Abs(F2 - F1)
             dNext = Math.Abs(F2 - F3)
             tPrev = T2 - T1
-            tNext = T3 - T1
+            tNext = T3 - T2
             Ps = dPrev / tPrev
             Ns = dNext / tNext
             TtP = Ps + Ns
@@ -728,7 +731,11 @@ Partial Public Class Melting_Curve
                 Next
             Next
 
+            ' The image shown before is disposed once it is replaced.
+            Dim shown As Image = pbMeltCurve.Image
             pbMeltCurve.Image = btm
+            If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
+            dL.Dispose() : p.Dispose() : Toreak.Dispose()
         Catch ex As Exception
 
         End Try

@@ -19,6 +19,25 @@ Public Class AnalysisTests
         Assert.InRange(sTF(5, 0, 16), 84.0!, 85.5!)
         Assert.InRange(sTF(3, 0, 16), 74.0!, 75.5!)
         Assert.True(peaks(16) > peaks(0))
+        ' A trough between equal slopes lies at its middle sample.
+        Assert.Equal(60.2!, CSng(Invoke(frm, "Get_Temp", 14.0!, 10.0!, 14.0!, 60.0!, 60.2!, 60.4!, False)), 3)
+    End Sub
+
+    ''' <summary>
+    ''' Job 2: File > Open data file... with a field that is no number says so in an Error box.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenDataFileReportsAFieldThatIsNoNumber()
+        Dim file As String = WriteRun(NewFolder())
+        IO.File.WriteAllText(file, "x" & IO.File.ReadAllText(file))
+        Dim frm As Melting_Curve = NewMain()
+        Dim titles As New List(Of String)
+        Answering(Sub() CType(GetField(frm, "mmMRun"), MenuItem).PerformClick(),
+                  Sub(f As Form)
+                      titles.Add(f.Text)
+                      If Not Click(f, "Yes", "OK") Then AnswerFile(f, file)
+                  End Sub)
+        Assert.Contains("Error", titles)
     End Sub
 
     ''' <summary>Job 21: File > Exit fades the window out and closes it.</summary>

@@ -87,6 +87,8 @@ Public Class ExportTests
         Dim subDir As String = Path.Combine(dir, "sub")
         File.Delete(Path.ChangeExtension(WriteRun(subDir, "run2"), ".tem"))
         File.Copy(Path.Combine(dir, "p.pla"), Path.Combine(subDir, "p.pla"))
+        ' Data with a field that is no number gives no report.
+        File.WriteAllText(Path.Combine(subDir, "bad.unc"), "x" & File.ReadAllText(Path.Combine(subDir, "run2.unc")))
         Dim frm As Melting_Curve = NewMain()
         Answering(Sub() Invoke(frm, "BatchJobs", dir), "OK")
         Dim p As String = File.ReadAllText(Path.Combine(dir, "run1.unc-p.pla.xls"))
@@ -102,6 +104,7 @@ Public Class ExportTests
         Assert.InRange(CSng(Row(p, "A1")(1)), 79.0!, 80.5!)
         Assert.InRange(CSng(Row(q, "A1")(1)), 80.5!, 82.0!)
         Assert.InRange(CSng(Row(q, "A2")(1)), 81.0!, 82.0!)
+        Assert.False(File.Exists(Path.Combine(subDir, "bad.unc-p.pla.xls")))
         Dim r As String = File.ReadAllText(Path.Combine(subDir, "run2.unc-p.pla.xls"))
         Assert.StartsWith("Plate setup file " & vbTab & "p.pla" & vbTab & "Data file" & vbTab & "run2.unc" & vbCrLf, r)
         ' On the made scale the peak that the .tem puts at 79.4 degrees reads about 77.7.

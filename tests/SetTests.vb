@@ -39,7 +39,8 @@ Public Class SetTests
 
     ''' <summary>
     ''' Job 13: after Selected peaks..., a press and a drag on the Peaks view draw the box on a copy
-    ''' of the graph, with no click on the graph before.
+    ''' of the graph, with no click on the graph before; the copy a later move replaces is disposed.
+    ''' A run of ten readings lets the box be drawn and released too.
     ''' </summary>
     <Fact>
     Public Sub BoxIsDrawnFromTheFirstPress()
@@ -51,6 +52,19 @@ Public Class SetTests
         Invoke(graph, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
         Invoke(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 200, 150, 0))
         Assert.True(CountColour(graph.Image, Color.Red) > CountColour(CType(GetField(frm, "btm"), Bitmap), Color.Red) + 100)
+        Dim first As Image = graph.Image
+        Invoke(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 210, 160, 0))
+        Assert.Throws(Of ArgumentException)(Function() first.Width)
+
+        Dim unc As String = WriteRun(NewFolder())
+        For Each file As String In {unc, IO.Path.ChangeExtension(unc, ".tem")}
+            IO.File.WriteAllLines(file, IO.File.ReadAllLines(file).Take(10))
+        Next
+        SetField(frm, "DataFileName", unc)
+        Invoke(frm, "MRun", True)
+        CType(GetField(frm, "miPeaks"), MenuItem).PerformClick()
+        Invoke(graph, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+        Invoke(graph, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 200, 150, 0))
     End Sub
 
     ''' <summary>
