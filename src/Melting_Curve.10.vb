@@ -44,12 +44,13 @@ Partial Public Class Melting_Curve
     Private Sub miTFC_Click(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles miTFC.Click
         Try
-            Dim frm As New Input_Form("Enter dF/dT stringency value", _
+            Using frm As New Input_Form("Enter dF/dT stringency value", _
                 XYfactor(GetSetIndex(), 1).ToString, "Custom value", 10, 0.1, Input_Form.Value_Type.tSingle)
-            frm.ShowDialog()
-            ' Cancelling leaves both the stored value and the ticked item unchanged.
-            If frm.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
-            XYfactor(GetSetIndex(), 1) = frm.ToSingle
+                frm.ShowDialog()
+                ' Cancelling leaves both the stored value and the ticked item unchanged.
+                If frm.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+                XYfactor(GetSetIndex(), 1) = frm.ToSingle
+            End Using
             Ytick(sender)
         Catch ex As Exception
         End Try

@@ -70,7 +70,7 @@ Partial Public Class Melting_Curve
                 Next
             Next
 
-
+            g.Dispose() : p2.Dispose() : pGrey.Dispose()
             Return btm
         Catch ex As Exception
 
@@ -138,7 +138,7 @@ Partial Public Class Melting_Curve
                 Next
             Next
 
-
+            p2.Dispose() : pGrey.Dispose()
             Return btm
         Catch ex As Exception
             Return btm
@@ -202,6 +202,7 @@ Partial Public Class Melting_Curve
                 Next
             Next
 
+            p2.Dispose() : pGrey.Dispose()
             Return True
         Catch ex As Exception
             Return False

@@ -74,7 +74,7 @@ Partial Public Class Melting_Curve
 
         ' Xrange reads the temperature ten entries before the end, so short series are rejected
         ' here.
-        If setindex = -1 Or Temperature.Length < 10 Then Exit Function
+        If setindex = -1 Or Temperature.Length < 11 Then Exit Function
 
         strWellList = SetsWells(setindex)
         strWells = strWellList
@@ -183,7 +183,7 @@ Partial Public Class Melting_Curve
             '
             ' Find the most common number of peaks and use this as the primary pick
             '
-            For i = 0 To 7
+            For i = 1 To 7
                 If NewCount(i) > Highest Then
                     Highest = NewCount(i)
                     intBest = i 'This is the most common peak number
@@ -477,6 +477,11 @@ Partial Public Class Melting_Curve
             End If
 
         Next sngTemp
+        For Each p As Pen In refPen
+            p.Dispose()
+        Next
+        Graticule.Dispose()
+        Cent.Dispose()
         If bText = True Then
 
 
@@ -546,6 +551,7 @@ Partial Public Class Melting_Curve
             ' Get_Cutoff_Set.
             g.DrawLine(b, 0, Y_limit - Result(1) * sngScale, X_limit, Y_limit - Result(1) * sngScale)
             g.DrawLine(b, X_limit / Xrange * (Result(0) - XO), Y_limit, X_limit / Xrange * (Result(0) - XO), 0)
+            b.Dispose()
 
         End If
         Return Nothing
@@ -570,7 +576,7 @@ Partial Public Class Melting_Curve
         'Clear store variables
         sX = 0
         sXp = 0
-        sYm = 0
+        sXm = 0
         sY = 0
         sYp = 0
         sYm = 0

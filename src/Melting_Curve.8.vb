@@ -166,6 +166,7 @@ Partial Public Class Melting_Curve
                 Draw(gObject, btm)
                 pbMeltCurve.Image = btm
         End Select
+        gObject.Dispose()
     End Sub
 
 #End Region
@@ -236,6 +237,7 @@ Partial Public Class Melting_Curve
 
     Private Sub tCycle_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tCycle.Tick
         Dim g As Graphics
+        Dim shown As Image = pbMeltCurve.Image
 
         btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
         g = Graphics.FromImage(btm)
@@ -263,6 +265,8 @@ Partial Public Class Melting_Curve
 
         pbMeltCurve.Image = btm
         g.Dispose()
+        ' The image shown at the last tick is disposed once it is replaced.
+        If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
 
     End Sub
 
@@ -329,7 +333,8 @@ Partial Public Class Melting_Curve
         ft = New Font("Arial", 10, GraphicsUnit.Point)
         sb = Brushes.Black
         g.DrawString("Well name: " & SetsWellName(CInt(sWells(iTick)) - 1), ft, sb, 450, 10)
-
+        pwT.Dispose()
+        ft.Dispose()
 
     End Sub
 
@@ -362,7 +367,7 @@ Partial Public Class Melting_Curve
         End Select
 
         pbMeltCurve.Image = btm
-
+        g.Dispose()
 
     End Sub
 
@@ -391,6 +396,7 @@ Partial Public Class Melting_Curve
         End Select
 
         pbMeltCurve.Image = btm
+        g.Dispose()
 
     End Sub
 
@@ -461,9 +467,9 @@ Partial Public Class Melting_Curve
 
         Dim iSet As Integer
 
-        ' The scale reads Temperature(upper bound - 10), so fewer than 10 readings cannot be
+        ' The scale reads Temperature(upper bound - 10), so fewer than 11 readings cannot be
         ' plotted.
-        If setindex = -1 Or Temperature.Length < 10 Then Exit Sub
+        If setindex = -1 Or Temperature.Length < 11 Then Exit Sub
 
         sngMinX = Temperature(1) 'Make the X scale start at 0 to make the math easier
         sngMaxX = Temperature(Temperature.GetUpperBound(0) - 10)
@@ -673,6 +679,10 @@ Partial Public Class Melting_Curve
             End If
         Next iSet
 
+        For Each p As Pen In pS
+            p.Dispose()
+        Next
+        pBlack.Dispose()
     End Sub
 
 #End Region

@@ -10,7 +10,7 @@ Partial Public Class Melting_Curve
         Dim strVal As String, Split() As String, ControlID As Integer
         Dim SetIndex As Integer
         Dim X1 As Single, X2 As Single, tempPlotWidth As Single
-        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 10 Then Exit Sub
+        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
 
         ' Set well lists are stored as ":3:7:12:"; removing the first and last character leaves
         ' "3:7:12" for the split.
@@ -66,6 +66,7 @@ Partial Public Class Melting_Curve
         ' Maps temperature to pixels across 994 px; e.g. span 60 to 95 and X1 = 80 gives 994 / 35
         ' * 20, about 568. Y grows downward from 633, so the top edge uses Y2.
         g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        PenV.Dispose()
         pbMeltCurve.Image = btm
 
         ' No keeps selection mode on so the user can draw another box, Yes ends it and builds the
@@ -135,7 +136,7 @@ Partial Public Class Melting_Curve
         Dim SetIndex As Integer
         Dim X1 As Single, X2 As Single, tempPlotWidth As Single
 
-        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 10 Then Exit Sub
+        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim MinTarget As Single
         Dim Xn As Single, Yn As Single
@@ -180,6 +181,7 @@ Partial Public Class Melting_Curve
         MinTarget -= tempPlotWidth
 
         g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        PenV.Dispose()
         pbMeltCurve.Image = btm
 
         Select Case MsgBox("Do you want to produce a set containing these peaks?", MsgBoxStyle.YesNoCancel, "Curve select")
@@ -228,7 +230,7 @@ Partial Public Class Melting_Curve
         Dim strVal As String, Split() As String, ControlID As Integer
         Dim SetIndex As Integer
         Dim X1 As Single, X2 As Single, tempPlotWidth As Single
-        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 10 Then Exit Sub
+        SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
 
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim MinTarget As Single
@@ -274,6 +276,7 @@ Partial Public Class Melting_Curve
         MinTarget -= tempPlotWidth
 
         g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        PenV.Dispose()
         pbMeltCurve.Image = btm
 
         Select Case MsgBox("Do you want to produce a set containing these peaks?", MsgBoxStyle.YesNoCancel, "Curve select")
@@ -328,9 +331,9 @@ Partial Public Class Melting_Curve
                 Yn = ssY(R, i)
                 If Xn > X1 And Xn < X2 Then
                     If Yn > Y1 And Yn < Y2 Then
-                        ' Drops a ":well:" entry left by the peak loop before the well is added
-                        ' again here.
-                        strVal = strVal.Replace(":" & Well & ":", ":")
+                        ' Drops the well's entry left by the peak loop before the well is added
+                        ' again here; the leading colon lets the first entry match too.
+                        strVal = (":" & strVal).Replace(":" & Well & ":", ":").Substring(1)
                         strVal = strVal & Well & ":"
                         Exit Do
                     End If
@@ -347,7 +350,7 @@ Partial Public Class Melting_Curve
     ''' control well, the one at position ControlID in the set's well list.
     ''' </summary>
     Private Sub ProduceSet(ByVal SetIndex As Integer, ByVal ControlID As Integer, ByVal Xrange As Single, ByVal Yrange As Single)
-        If SetIndex = -1 Or Temperature.Length < 10 Then Exit Sub
+        If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
         Dim ConID As Integer, Pos As Integer, all As Integer
         Dim strVal As String, Split() As String, Target As Integer
         Dim MinTarget As Single, MaxTarget As Single
@@ -514,10 +517,11 @@ Partial Public Class Melting_Curve
 ''' </summary>
 Private Sub miTC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miTC.Click
     Try
-        Dim IFResult As New Input_Form("Enter temperature stringency value", XYfactor(GetSetIndex(), 0).ToString, "Custom value", 10.0, 0.1, Input_Form.Value_Type.tSingle)
-        IFResult.ShowDialog()
-        If IFResult.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
-        XYfactor(GetSetIndex(), 0) = IFResult.ToSingle
+        Using IFResult As New Input_Form("Enter temperature stringency value", XYfactor(GetSetIndex(), 0).ToString, "Custom value", 10.0, 0.1, Input_Form.Value_Type.tSingle)
+            IFResult.ShowDialog()
+            If IFResult.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+            XYfactor(GetSetIndex(), 0) = IFResult.ToSingle
+        End Using
         Xtick(sender)
     Catch ex As Exception
     End Try

@@ -84,6 +84,17 @@ Public Class SetTests
         Dim wells() As String = CType(GetField(frm, "SetsWells"), String())
         Assert.Equal(":1:2:3:4:5:6:7:8:", wells(0))
         Assert.Equal(":17:18:19:20:21:22:23:24:", wells(1))
+
+        ' In that set, a well whose peak and shoulder both lie in the box joins a new
+        ' peaks-and-shoulders set once.
+        Dim sets As ComboBox = CType(GetField(frm, "cboSets"), ComboBox)
+        sets.SelectedIndex = sets.Items.IndexOf("Set 1 subset (1)")
+        CType(GetField(frm, "ssX"), Single(,))(16, 0) = sTF(3, 0, 16)
+        CType(GetField(frm, "ssY"), Single(,))(16, 0) = sTF(3, 1, 16)
+        ' The canvas drawn on before was shown on the graph, and a redraw has disposed it.
+        btm = Canvas(g)
+        Answering(Sub() Invoke(frm, "PeakShoulderSet", sTF(3, 0, 16), sTF(3, 1, 16), 0.5!, 20.0!, g, btm), "Yes", "OK")
+        Assert.Equal(":18:19:20:21:22:23:24:17:", CType(GetField(frm, "SetsWells"), String())(2))
     End Sub
 
 End Class
