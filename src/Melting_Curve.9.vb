@@ -508,7 +508,12 @@ Partial Public Class Melting_Curve
         ' ones half as often.
         Col = CInt(Rnd() * This_Colour.GetUpperBound(0)) : SetsColour(SetID) = This_Colour(Col)
 
+        ' The automatic cycle waits while the plate setup is open, so it draws no set that has
+        ' just given up its wells; it goes on if the cycle is still on afterwards.
+        Dim bCycling As Boolean = tCycle.Enabled
+        tCycle.Enabled = False
         Call GET_SET_Sets(False)
+        tCycle.Enabled = bCycling And miAutoCycle.Checked
     End Sub
 
 ''' <summary>

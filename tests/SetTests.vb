@@ -97,4 +97,26 @@ Public Class SetTests
         Assert.Equal(":18:19:20:21:22:23:24:17:", CType(GetField(frm, "SetsWells"), String())(2))
     End Sub
 
+    ''' <summary>
+    ''' Jobs 13 and 9: a box that takes every well of the set on the Peaks view while the automatic
+    ''' cycle runs makes the new set; the cycle waits while the plate setup is open and goes on after.
+    ''' </summary>
+    <Fact>
+    Public Sub BoxTakingTheWholeSetWhileCycling()
+        Dim frm As Melting_Curve = LoadedMain()
+        OpenPlate(frm, PlaLine(0, ":17:18:19:20:21:22:23:24:", Color.Blue, 0))
+        Invoke(GetField(frm, "btnStats"), "OnClick", EventArgs.Empty)
+        CType(GetField(frm, "miAutoCycle"), MenuItem).Checked = True
+        Dim cycle As Timer = CType(GetField(frm, "tCycle"), Timer)
+        cycle.Interval = 1
+        cycle.Enabled = True
+        Dim sTF(,,) As Single = CType(GetField(frm, "sTF"), Single(,,))
+        Dim g As Graphics = Nothing
+        Dim btm As Bitmap = Canvas(g)
+        Answering(Sub() Invoke(frm, "CreatePeakSet", sTF(3, 0, 16), sTF(3, 1, 16), 0.5!, 20.0!, g, btm), "Yes", "OK")
+        Assert.Equal(":17:18:19:20:21:22:23:24:", CType(GetField(frm, "SetsWells"), String())(1))
+        Assert.True(cycle.Enabled)
+        cycle.Enabled = False
+    End Sub
+
 End Class
