@@ -390,7 +390,6 @@ Partial Public Class Plate_setup
 
             If SetsControl(i).Length <> 1 Then
                 'If control then put red text
-                ControlNames(i) = ""
                 For Each obj In Me.Controls
                     If obj.Tag IsNot Nothing Then
                         If SetsControl(i).IndexOf(":" & CStr(obj.Tag) & ":") <> -1 Then
