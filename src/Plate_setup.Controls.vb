@@ -1,0 +1,54 @@
+Partial Class Plate_setup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnF10 As System.Windows.Forms.Button
+    Friend WithEvents btnF9 As System.Windows.Forms.Button
+    Friend WithEvents btnF8 As System.Windows.Forms.Button
+    Friend WithEvents btnF7 As System.Windows.Forms.Button
+    Friend WithEvents btnF6 As System.Windows.Forms.Button
+    Friend WithEvents btnF12 As System.Windows.Forms.Button
+    Friend WithEvents btnF11 As System.Windows.Forms.Button
+    Friend WithEvents btnF5 As System.Windows.Forms.Button
+    Friend WithEvents btnF4 As System.Windows.Forms.Button
+    Friend WithEvents btnF3 As System.Windows.Forms.Button
+    Friend WithEvents btnF2 As System.Windows.Forms.Button
+    Friend WithEvents btnF1 As System.Windows.Forms.Button
+    Friend WithEvents btnH12 As System.Windows.Forms.Button
+    Friend WithEvents btnH11 As System.Windows.Forms.Button
+    Friend WithEvents btnH10 As System.Windows.Forms.Button
+    Friend WithEvents btnH9 As System.Windows.Forms.Button
+    Friend WithEvents btnH8 As System.Windows.Forms.Button
+    Friend WithEvents btnH7 As System.Windows.Forms.Button
+    Friend WithEvents btnH6 As System.Windows.Forms.Button
+    Friend WithEvents btnH5 As System.Windows.Forms.Button
+    Friend WithEvents btnH4 As System.Windows.Forms.Button
+    Friend WithEvents btnH3 As System.Windows.Forms.Button
+    Friend WithEvents btnH2 As System.Windows.Forms.Button
+    Friend WithEvents btnH1 As System.Windows.Forms.Button
+    Friend WithEvents btnG12 As System.Windows.Forms.Button
+    Friend WithEvents btnG11 As System.Windows.Forms.Button
+    Friend WithEvents btnG10 As System.Windows.Forms.Button
+    Friend WithEvents btnG9 As System.Windows.Forms.Button
+    Friend WithEvents btnG8 As System.Windows.Forms.Button
+    Friend WithEvents btnG7 As System.Windows.Forms.Button
+    Friend WithEvents btnG6 As System.Windows.Forms.Button
+    Friend WithEvents btnG5 As System.Windows.Forms.Button
+    Friend WithEvents btnG4 As System.Windows.Forms.Button
+    Friend WithEvents btnG3 As System.Windows.Forms.Button
+    Friend WithEvents btnG2 As System.Windows.Forms.Button
+    Friend WithEvents btnG1 As System.Windows.Forms.Button
+    Friend WithEvents cd As System.Windows.Forms.ColorDialog
+    Friend WithEvents gbPlate As System.Windows.Forms.GroupBox
+    Friend WithEvents gbSets As System.Windows.Forms.GroupBox
+    Friend WithEvents cboSets As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnColour As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents chkBlank As System.Windows.Forms.CheckBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents chkControl As System.Windows.Forms.CheckBox
+    Friend WithEvents lblY As System.Windows.Forms.Label
+End Class
