@@ -1,6 +1,3 @@
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
-Imports System.Drawing.Printing
 Partial Public Class Melting_Curve
     Inherits System.Windows.Forms.Form
 

@@ -1,8 +1,4 @@
 Option Strict On
-Imports Microsoft.VisualBasic
-Imports Microsoft.VisualBasic.FileIO
-Imports System.Net.Sockets
-Imports System.Math
 Partial Public Class Melting_Curve
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,4 @@
 Imports System.Math
-Imports System.IO
 
 Partial Public Class Melting_Curve
     Inherits System.Windows.Forms.Form
