@@ -1,15 +1,6 @@
 Partial Public Class Melting_Curve
     Inherits System.Windows.Forms.Form
 
-    '**********************************************************************************
-    ' arrays used for storing gr raph data
-    '***********************************************************************
-    'Melt Data array
-    'Three dimensional array, save til required, stores Temp first peak then OD first peak then Temp 2nd peak then OD 2nd
-    'general variables for calculating peaks
-    'Sets arrays
-    'enum for various functions linked to mouse
-
     Private Sub GET_SET_Sets(ByVal NewPlate As Boolean)
         ' allows user to set up the plate
         Dim PS As New Melting_Point.Plate_setup

@@ -4,28 +4,15 @@ Option Explicit On
 Partial Public Class Melting_Curve
 	Inherits System.Windows.Forms.Form
 	#Region "Menu Items"
-    ''' <summary>
-    ''' Handles clauses bind to these fields only because they are declared WithEvents. Assigning a
-    ''' new instance to a field moves its handlers to that instance, and setting it to Nothing
-    ''' detaches them.
-    ''' </summary>
     Friend WithEvents miOne As System.Windows.Forms.MenuItem
     Friend WithEvents miPointNine As System.Windows.Forms.MenuItem
     Friend WithEvents miPointEight As System.Windows.Forms.MenuItem
     Friend WithEvents miPointSeven As System.Windows.Forms.MenuItem
     Friend WithEvents miPointSix As System.Windows.Forms.MenuItem
-    ''' <summary>
-    ''' tCycle is a Windows Forms timer, so its Tick is raised on the UI thread through the message
-    ''' loop. Handlers can update controls directly, ticks never overlap, and a slow handler freezes
-    ''' the window while it runs.
-    ''' </summary>
     Friend WithEvents tCycle As System.Windows.Forms.Timer
     Friend WithEvents miAutoCycle As System.Windows.Forms.MenuItem
     Friend WithEvents miCycleView As System.Windows.Forms.MenuItem
     Friend WithEvents miCycleManuel As System.Windows.Forms.MenuItem
-    ''' <summary>
-    ''' Friend access lets any code in the same assembly reach these buttons, not only this form.
-    ''' </summary>
     Friend WithEvents BtnPrevious As System.Windows.Forms.Button
     Friend WithEvents btnNext As System.Windows.Forms.Button
     Friend WithEvents miShowShoulder As System.Windows.Forms.MenuItem

@@ -3,12 +3,6 @@ Imports System.Math
 Partial Public Class Melting_Curve
     Inherits System.Windows.Forms.Form
 
-#Region "Global Variables"
-
-    'Save temp high F, temp high X, temp mid X, temp low X, temp low F, temp end max X
-    'Sets variables
-#End Region
-
 #Region "Standard deviation and average of a single but so SetX and SetY (they should be vertical)"
     ''' <summary>
     ''' Average and sample standard deviation (n - 1 divisor) of X and of Y, kept in avX, avY,

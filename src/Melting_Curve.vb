@@ -40,8 +40,7 @@ Partial Public Class Melting_Curve
     Private g As Graphics
     Private btm As Bitmap
     ''' <summary>
-    ''' Arrays dimensioned 95 have indices 0 to 95, one slot per well of the 96-well plate; the
-    ''' other dimension holds two values per well.
+    ''' The temperature (0) and dF/dT (1) stringency factors of each of the 96 sets.
     ''' </summary>
     Private XYfactor(95, 1) As Single
     Dim bSelectJob As Boolean = False
@@ -51,10 +50,6 @@ Partial Public Class Melting_Curve
     Dim bdFdTCutOff As Boolean = False
     Dim PlateFileName As String
     Dim DataFileName As String
-    ''' <summary>
-    ''' Declared as a single-element array (index 0 in each dimension), so it holds no real readings
-    ''' until it is given new bounds.
-    ''' </summary>
     Dim MeltData(0, 0) As Single
     Dim Temperature(0) As Single
     ''' <summary>
@@ -70,7 +65,7 @@ Partial Public Class Melting_Curve
     ''' </summary>
     Private ssX(95, 5), ssY(95, 5), ssSXmpYmp(3, 5) As Single
     ''' <summary>
-    ''' 96 rows by 12 flags, indexed by well first.
+    ''' 12 analysis flags for each of the 96 sets, indexed by set first.
     ''' </summary>
     Dim SetsAnalyse(95, 11) As Boolean
     Dim SetsName(95), SetsBlank(95), SetsWells(95), SetsControls(95), SetsWellName(95) As String
@@ -97,9 +92,6 @@ Partial Public Class Melting_Curve
     Dim tempPlate As String
     Dim iTick As Int32 = -1
     Dim ix, iy, iex, iey As Int32
-    ''' <summary>
-    ''' 26 colours, indices 0 to 25; any index used here must stay in that range.
-    ''' </summary>
     Dim This_Colour() As Color = {Color.Aqua, Color.DodgerBlue, Color.Brown, Color.Chocolate, Color.Firebrick, Color.DeepSkyBlue, Color.Gray, Color.HotPink, Color.Indigo, Color.IndianRed, Color.Khaki, Color.LawnGreen, Color.Magenta, Color.Maroon, Color.Navy, Color.Orange, Color.Plum, Color.Purple, Color.RoyalBlue, Color.SteelBlue, Color.Tan, Color.Tomato, Color.Violet, Color.Wheat, Color.Yellow, Color.PowderBlue}
     Private Exclude As Boolean = True
     Private STDEV As Boolean = True
@@ -120,14 +112,11 @@ Partial Public Class Melting_Curve
 
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Other managed objects are released only on an explicit Dispose call; when called from
-        ' the finalizer they may already be collected.
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
         End If
-        ' The base form is disposed in both cases, after the components.
         MyBase.Dispose(disposing)
     End Sub
 

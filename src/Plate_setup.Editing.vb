@@ -2,10 +2,6 @@ Imports System.Threading
 Partial Public Class Plate_setup
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-    'Dimension variables for sets
-#End Region
-
 #Region "Plate setup functions"
 
     Friend Sub DrawButtons()

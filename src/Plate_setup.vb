@@ -4,11 +4,6 @@ Partial Public Class Plate_setup
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' One button per well, rows A to H by columns 1 to 12, 96 in all. Because they are WithEvents,
-    ''' assigning a new control to one of these fields moves its Handles-clause handlers to the new
-    ''' control.
-    ''' </summary>
     Friend WithEvents btnA6 As System.Windows.Forms.Button
     Friend WithEvents btnA1 As System.Windows.Forms.Button
     Friend WithEvents btnA2 As System.Windows.Forms.Button
@@ -70,73 +65,33 @@ Partial Public Class Plate_setup
     Friend WithEvents btnC7 As System.Windows.Forms.Button
     Friend WithEvents btnC6 As System.Windows.Forms.Button
 
-    ''' <summary>
-    ''' Field initialisers run before the body of Sub New, so this is already True while
-    ''' InitializeComponent raises events for the controls it sets up.
-    ''' </summary>
     Dim bLoading As Boolean = True
 
     'make public variables
     Public SetsName(95) As String
-    ''' <summary>
-    ''' An upper bound of 95 gives 96 slots, indices 0 to 95, one per well. Index 96 throws
-    ''' IndexOutOfRangeException. Elements start as Nothing, not as empty strings, so read them with
-    ''' that in mind.
-    ''' </summary>
     Public SetsBlank(95) As String
     Public SetsWells(95) As String
-    ''' <summary>
-    ''' Unset entries hold the default Color, which equals Color.Empty, not a visible colour.
-    ''' </summary>
     Public SetsColour(95) As Drawing.Color
-    ''' <summary>
-    ''' This has the same size and starting contents as the arrays declared with a bound, so both
-    ''' forms can be indexed the same way.
-    ''' </summary>
     Public SetsControl() As String = New String(95) {}
     Public SetsWellName() As String = New String(95) {}
-    ''' <summary>
-    ''' This is 96 rows by 2 columns. Both bounds are inclusive, so valid indices are (0 to 95, 0 to
-    ''' 1), and every value starts at 0.
-    ''' </summary>
     Public SetsDeviation(95, 1) As Single
     Public SetsCutOff(95, 1) As Single
     Public setsPlateName As String
-    ''' <summary>
-    ''' This is 96 rows by 12 columns, and every entry starts as False.
-    ''' </summary>
     Public SetsAnalysis(95, 11) As Boolean
-    ''' <summary>
-    ''' The shape is 96 by 2, matching SetsDeviation and SetsCutOff, and values start at 0.
-    ''' </summary>
     Public XY(95, 1) As Single
-    ''' <summary>
-    ''' These private arrays match the public ones in size, so the same index range applies.
-    ''' </summary>
     Dim BlankNames() As String = New String(95) {}
     Dim ControlNames() As String = New String(95) {}
-    ''' <summary>
-    ''' This starts as False.
-    ''' </summary>
     Dim Off As Boolean
 
-    ''' <summary>
-    ''' Every WithEvents control field is Nothing until InitializeComponent returns, so no control
-    ''' can be touched before this call.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
 
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' components stays Nothing when no container was created. When disposing is False the call
-        ' comes from finalisation, and managed objects must not be touched.
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
-        ' This is reached whether or not components existed, so the base form always releases its
-        ' own resources.
         MyBase.Dispose(disposing)
     End Sub
 
