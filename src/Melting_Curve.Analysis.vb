@@ -16,7 +16,7 @@ Partial Public Class Melting_Curve
             PS.SetsWellName = SetsWellName.Clone
             PS.setsPlateName = PlateFileName
             PS.SetsDeviation = SetsDeviation.Clone
-            PS.SetsCutOff = SetSCutoff.Clone
+            PS.SetsCutOff = SetsCutoff.Clone
             PS.SetsAnalysis = SetsAnalyse.Clone
         Else
             'set to new parameters, (from scratch!!)
@@ -64,7 +64,7 @@ Partial Public Class Melting_Curve
             SetsWells = PS.SetsWells
             SetsControls = PS.SetsControl
             SetsWellName = PS.SetsWellName
-            SetSCutoff = PS.SetsCutOff
+            SetsCutoff = PS.SetsCutOff
             SetsDeviation = PS.SetsDeviation
             SetsAnalyse = PS.SetsAnalysis
             PlateFileName = PS.setsPlateName
@@ -129,7 +129,7 @@ Partial Public Class Melting_Curve
         PS.SetsWellName = SetsWellName
         PS.setsPlateName = PlateFileName
         PS.SetsDeviation = SetsDeviation
-        PS.SetsCutOff = SetSCutoff
+        PS.SetsCutOff = SetsCutoff
         PS.SetsAnalysis = SetsAnalyse
         Dim sFile As String = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save plate image", "bitmap (*.bmp)|*.bmp")
         ' FileString signals a cancelled dialog with "Cancel" or an empty string.
@@ -139,86 +139,86 @@ Partial Public Class Melting_Curve
         PS.Draw_Wells(sFile)
     End Sub
     Private Sub MRun(ByVal bSilent As Boolean)
-        Dim B1Cancelled As Boolean = False
+        Dim NoTemFile As Boolean = False
         Dim i, j As Integer
-        Dim sfile, SunitFile As String
-        Dim sLine(), sbit() As String
+        Dim TemFile, UncFile As String
+        Dim Lines(), Fields() As String
 
         Try
             If bSilent Then
-                SunitFile = DataFileName
+                UncFile = DataFileName
                 ' The .tem path replaces the last four characters, so it assumes a three-letter
                 ' extension.
-                sfile = SunitFile.Substring(0, SunitFile.Length - 4) & ".tem"
-                If System.IO.File.Exists(sfile) = False Then
-                    B1Cancelled = True
+                TemFile = UncFile.Substring(0, UncFile.Length - 4) & ".tem"
+                If System.IO.File.Exists(TemFile) = False Then
+                    NoTemFile = True
                 End If
             Else
-                SunitFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.unc)|*.unc|Light scanner files (*.mlt)|*.mlt")
-                If SunitFile = "Cancel" Or SunitFile = "" Then
+                UncFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.unc)|*.unc|Light scanner files (*.mlt)|*.mlt")
+                If UncFile = "Cancel" Or UncFile = "" Then
                     Exit Sub
                 End If
 
-                mmNone.Text = IO.Path.GetFileName(SunitFile)
+                mmNone.Text = IO.Path.GetFileName(UncFile)
                 mmNone.Visible = True
                 ' get TEMfile 
-                sfile = SunitFile.Substring(0, SunitFile.Length - 4) & ".tem"
-                If System.IO.File.Exists(sfile) Then
-                    If MsgBox("Do you want to use this file for your temperature data?" & vbCrLf & sfile, vbYesNo, "temeperature file") = vbNo Then
-                        sfile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.tem)|*.tem")
-                        If sfile = "Cancel" Or sfile = "" Then
-                            B1Cancelled = True
+                TemFile = UncFile.Substring(0, UncFile.Length - 4) & ".tem"
+                If System.IO.File.Exists(TemFile) Then
+                    If MsgBox("Do you want to use this file for your temperature data?" & vbCrLf & TemFile, vbYesNo, "temeperature file") = vbNo Then
+                        TemFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner UNC file.", "Light scanner files (*.tem)|*.tem")
+                        If TemFile = "Cancel" Or TemFile = "" Then
+                            NoTemFile = True
                         End If
                     End If
                 Else
-                    sfile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner TEM file.", "Light scanner files (*.tem)|*.tem")
-                    If sfile = "Cancel" Or sfile = "" Then
-                        B1Cancelled = True
+                    TemFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "Select Light scanner TEM file.", "Light scanner files (*.tem)|*.tem")
+                    If TemFile = "Cancel" Or TemFile = "" Then
+                        NoTemFile = True
                     End If
                 End If
                 ' have file names read in data
-                DataFileName = SunitFile
+                DataFileName = UncFile
             End If
-            ReDim sbit(95)
+            ReDim Fields(95)
             'get UNC file
-            Dim MyFile As String
+            Dim FileText As String
             Try
-                Dim objReader As New System.IO.StreamReader(SunitFile)
-                MyFile = objReader.ReadToEnd()
+                Dim objReader As New System.IO.StreamReader(UncFile)
+                FileText = objReader.ReadToEnd()
                 objReader.Close()
             Catch EX As Exception
                 MsgBox("Error reading '.UNC/.MLT' file!", MsgBoxStyle.Information, "File access error")
                 Exit Sub
             End Try
             ' Removing CR lets both CRLF and LF files split into lines.
-            sLine = MyFile.Replace(vbCr, "").Split(vbLf)
+            Lines = FileText.Replace(vbCr, "").Split(vbLf)
             'map stream into a 2d array
-            ReDim MeltData(sLine.GetUpperBound(0) - 1, 95)
+            ReDim MeltData(Lines.GetUpperBound(0) - 1, 95)
             For i = 0 To MeltData.GetUpperBound(0)
-                sbit = sLine(i).Split(vbTab)
+                Fields = Lines(i).Split(vbTab)
                 ' The last tab field on each line is not read.
-                For j = 0 To sbit.GetUpperBound(0) - 1
-                    MeltData(i, j) = CSng(sbit(j))
+                For j = 0 To Fields.GetUpperBound(0) - 1
+                    MeltData(i, j) = CSng(Fields(j))
                 Next
             Next
             ' load Tem file if available
-            If B1Cancelled = False Then
+            If NoTemFile = False Then
                 Try
-                    Dim objReader As New System.IO.StreamReader(sfile)
-                    MyFile = objReader.ReadToEnd()
+                    Dim objReader As New System.IO.StreamReader(TemFile)
+                    FileText = objReader.ReadToEnd()
                     objReader.Close()
                 Catch EX As Exception
                     MsgBox("Error reading '.TEM' file!", MsgBoxStyle.Information, "File access error")
                     Exit Sub
                 End Try
-                sLine = MyFile.Replace(vbCr, "").Split(vbLf)
-                ReDim Temperature(sLine.GetUpperBound(0) - 1)
+                Lines = FileText.Replace(vbCr, "").Split(vbLf)
+                ReDim Temperature(Lines.GetUpperBound(0) - 1)
                 Array.Clear(Temperature, 0, Temperature.Length)
                 Array.Clear(ssX, 0, 95)
                 Array.Clear(ssY, 0, 95)
                 'map stream into a 2d array
                 For i = 0 To Temperature.GetUpperBound(0)
-                    Temperature(i) = CSng(sLine(i))
+                    Temperature(i) = CSng(Lines(i))
                 Next
                 ' check length of temperature array and melt array!!
                 If Temperature.GetUpperBound(0) <> MeltData.GetUpperBound(0) Then
@@ -243,26 +243,26 @@ Partial Public Class Melting_Curve
             Array.Clear(ssX, 0, ssY.Length)
             Array.Clear(SetBrightness, 0, SetBrightness.Length)
             ' Starts high so the first well's brightness always replaces it.
-            GetFaintest = 100000
+            FaintestBrightness = 100000
             What_to_draw = Function_To_Do.Draw
             btnDraw.Focus()
-            Dim Hi As Integer, Td, brtns As Single
+            Dim Hi As Integer, Td, Brightness As Single
             Hi = MeltData.GetUpperBound(0)
             For i = 0 To 95
-                brtns = MeltData(0, i)
-                SetBrightness(i) = brtns
-                If brtns < GetFaintest Then
-                    GetFaintest = brtns
+                Brightness = MeltData(0, i)
+                SetBrightness(i) = Brightness
+                If Brightness < FaintestBrightness Then
+                    FaintestBrightness = Brightness
                 End If
                 ' Td is the last sample as a percentage of the first sample. It must be taken
                 ' before the loop below overwrites the column.
-                Td = MeltData(Hi, i) / brtns * 100.0! ' make sure starting plate is at 100 Intensity 
+                Td = MeltData(Hi, i) / Brightness * 100.0! ' make sure starting plate is at 100 Intensity 
                 'straighten the curve and correct data so that all begin at 100
                 For j = 0 To Hi
                     ' Scales each well so its first sample is 100, then subtracts the straight
                     ' line from 100 at j=0 to Td at j=Hi. Both end points become 0. Example: first
                     ' 2000, last 1000 gives Td=50, and the line at j=Hi/2 is 75.
-                    MeltData(j, i) = MeltData(j, i) / brtns * 100.0!
+                    MeltData(j, i) = MeltData(j, i) / Brightness * 100.0!
                     MeltData(j, i) -= (Td * j / Hi)
                     MeltData(j, i) -= (100 * (Hi - j) / Hi)
                 Next
@@ -278,8 +278,7 @@ Partial Public Class Melting_Curve
             Next
             ' get max descent
             ' do a six fold watch deviation window (faster!!)
-            Dim iCutOff, iBase As Integer
-            iBase = 994
+            Dim iCutOff As Integer
             iCutOff = 570
             For i = 0 To 95
                 iM(i) = Int32.MinValue
@@ -323,20 +322,18 @@ Partial Public Class Melting_Curve
     End Sub
     Private Sub Get_Points(ByVal bSilent As Boolean, ByVal Reset As Boolean)
         Dim deltaY, deltaX, dM, yN(), Slope As Single
-        Dim Peak1, Peak2, LastPeak, Hi, h, i, j, m, n, o As Integer
-        Dim Sf, Device As Single
+        Dim Peak1, Peak2, LastPeak, Hi, h, i, j, m, n As Integer
+        Dim Sf, TargetHeight As Single
         Dim Sm As Integer
-        Dim to_draw As New Pen(Color.Red, 1.0!)
-        Dim toCut As New Pen(Color.Blue, 1.0!)
-        Dim iy() As Single
+        Dim HeightFactor() As Single
         Dim TS As Single = Temperature(1)
         Dim TD As Single = Temperature(Temperature.GetUpperBound(0) - 1)
         TD -= TS
-        Device = 633
+        TargetHeight = 633
         Hi = MeltData.GetUpperBound(0)
         ' clear data
         ReDim yN(1)
-        ReDim iy(95)
+        ReDim HeightFactor(95)
         Array.Clear(sTF, 0, sTF.Length)
 
         Dim PeakFlag As Boolean
@@ -382,7 +379,6 @@ Partial Public Class Melting_Curve
                                                     m = m + 1
                                                 End If
                                                 PeakFlag = False
-                                                o = 0
                                                 LastPeak = Peak1
                                                 If Peak1 < Sm Then
                                                     Sm = Peak1
@@ -530,37 +526,37 @@ Partial Public Class Melting_Curve
                 Next
                 Standardise_Array()
                 'standardise all the melt curves to the same intensity
-                Device = 570
+                TargetHeight = 570
                 For i = 0 To 95  ' each set
                     If sTF(iPeak, 1, i) <> 0 Then
-                        iy(i) = Device / sTF(iPeak, 1, i)
-                        If iy(i) <> 1 Then
+                        HeightFactor(i) = TargetHeight / sTF(iPeak, 1, i)
+                        If HeightFactor(i) <> 1 Then
                             For j = 0 To Hi
-                                MeltData(j, i) = MeltData(j, i) * iy(i)
+                                MeltData(j, i) = MeltData(j, i) * HeightFactor(i)
                             Next
                         End If
-                        sTF(0, 1, i) = sTF(0, 1, i) * iy(i)
-                        sTF(1, 1, i) = sTF(1, 1, i) * iy(i)
-                        sTF(2, 1, i) = sTF(2, 1, i) * iy(i)
-                        sTF(3, 1, i) = sTF(3, 1, i) * iy(i)
-                        sTF(4, 1, i) = sTF(4, 1, i) * iy(i)
-                        sTF(5, 1, i) = sTF(5, 1, i) * iy(i)
-                        sTF(6, 1, i) = sTF(6, 1, i) * iy(i)
+                        sTF(0, 1, i) = sTF(0, 1, i) * HeightFactor(i)
+                        sTF(1, 1, i) = sTF(1, 1, i) * HeightFactor(i)
+                        sTF(2, 1, i) = sTF(2, 1, i) * HeightFactor(i)
+                        sTF(3, 1, i) = sTF(3, 1, i) * HeightFactor(i)
+                        sTF(4, 1, i) = sTF(4, 1, i) * HeightFactor(i)
+                        sTF(5, 1, i) = sTF(5, 1, i) * HeightFactor(i)
+                        sTF(6, 1, i) = sTF(6, 1, i) * HeightFactor(i)
 
                     ElseIf sTF(5, 1, i) <> 0 And iPeak = 3 Then
-                        iy(i) = Device / sTF(5, 1, i)
-                        If iy(i) <> 1 Then
+                        HeightFactor(i) = TargetHeight / sTF(5, 1, i)
+                        If HeightFactor(i) <> 1 Then
                             For j = 0 To Hi
-                                MeltData(j, i) = MeltData(j, i) * iy(i)
+                                MeltData(j, i) = MeltData(j, i) * HeightFactor(i)
                             Next
                         End If
-                        sTF(0, 1, i) = sTF(0, 1, i) * iy(i)
-                        sTF(1, 1, i) = sTF(1, 1, i) * iy(i)
-                        sTF(2, 1, i) = sTF(2, 1, i) * iy(i)
-                        sTF(3, 1, i) = sTF(3, 1, i) * iy(i)
-                        sTF(4, 1, i) = sTF(4, 1, i) * iy(i)
-                        sTF(5, 1, i) = sTF(5, 1, i) * iy(i)
-                        sTF(6, 1, i) = sTF(6, 1, i) * iy(i)
+                        sTF(0, 1, i) = sTF(0, 1, i) * HeightFactor(i)
+                        sTF(1, 1, i) = sTF(1, 1, i) * HeightFactor(i)
+                        sTF(2, 1, i) = sTF(2, 1, i) * HeightFactor(i)
+                        sTF(3, 1, i) = sTF(3, 1, i) * HeightFactor(i)
+                        sTF(4, 1, i) = sTF(4, 1, i) * HeightFactor(i)
+                        sTF(5, 1, i) = sTF(5, 1, i) * HeightFactor(i)
+                        sTF(6, 1, i) = sTF(6, 1, i) * HeightFactor(i)
                     End If
                 Next
             Catch EX As Exception
@@ -648,8 +644,8 @@ Partial Public Class Melting_Curve
         Try
             For mi = 0 To 95
                 If SetsWells(mi).IndexOf(":" & i.ToString & ":") > -1 Then
-                    yN(0) = SetSCutoff(mi, 0)
-                    yN(1) = SetSCutoff(mi, 1)
+                    yN(0) = SetsCutoff(mi, 0)
+                    yN(1) = SetsCutoff(mi, 1)
                     Exit For
                 End If
             Next
@@ -660,11 +656,11 @@ Partial Public Class Melting_Curve
     End Function
     Private Function Get_Cutoff_Set(ByVal i As Integer) As Single()
         Dim yN(1) As Single
-        ' These defaults are returned only if reading SetSCutoff throws.
+        ' These defaults are returned only if reading SetsCutoff throws.
         yN(0) = 50 : yN(1) = 57
         Try
-            yN(0) = SetSCutoff(i, 0)
-            yN(1) = SetSCutoff(i, 1)
+            yN(0) = SetsCutoff(i, 0)
+            yN(1) = SetsCutoff(i, 1)
         Catch ex As Exception
             Return yN
         End Try
@@ -672,50 +668,47 @@ Partial Public Class Melting_Curve
     End Function
     Private Sub Draw()
         ' draw up standard melt curve grpah to first peak Tm
-        Dim dL As Graphics
-        Dim upto As Integer
-        Dim pl, Hi, Lo, Ht, i As Integer
+        Dim gx As Graphics
+        Dim pl, Hi, Wd, Ht, i As Integer
         Dim p As Pen
         Dim myColour As Color
-        Dim Toreak As Pen
+        Dim RedPen As Pen
         Dim sWells() As String
         Dim sWell As String
         Dim sSet As Integer
-        Dim Tyalby, Tall As Single
+        Dim TFirst, TSpan As Single
         Dim yN() As Single
         Try
             Hi = MeltData.GetUpperBound(0)
-            Lo = 994 ' btm.Width
+            Wd = 994 ' btm.Width
             Ht = 633 ' btm.Height
 
             sSet = GetSetIndex()
-            Tyalby = Temperature(1)
-            Tall = Temperature(Temperature.GetUpperBound(0) - 10)
-            Tall -= Tyalby
+            TFirst = Temperature(1)
+            TSpan = Temperature(Temperature.GetUpperBound(0) - 10)
+            TSpan -= TFirst
             If sSet = -1 Then Exit Sub
             yN = Get_Cutoff_Set(sSet)
             myColour = SetsColour(sSet)
-            ' The size must match Lo and Ht, which drive the axis mapping.
-            btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
-            dL = Graphics.FromImage(btm)
+            btm = New Bitmap(Wd, Ht, Imaging.PixelFormat.Format32bppArgb)
+            gx = Graphics.FromImage(btm)
             p = New Pen(myColour, 1.0)
             ' Strips the outer colons so that ":3:7:" splits into "3" and "7".
             sWell = SetsWells(sSet).Substring(1, SetsWells(sSet).Length - 2)
             sWells = sWell.Split(":")
-            upto = sWells.GetUpperBound(0)
-            X_Y_Scale(dL, Tall, Tyalby)
-            Toreak = New Pen(Color.Red, 1.0!)
-            dL.DrawLine(Toreak, 0, Ht - yN(1) * sngScale, Lo, Ht - yN(1) * sngScale)
+            X_Y_Scale(gx, TSpan, TFirst)
+            RedPen = New Pen(Color.Red, 1.0!)
+            gx.DrawLine(RedPen, 0, Ht - yN(1) * sngScale, Wd, Ht - yN(1) * sngScale)
             ' The red lines mark the height cutoff horizontally and the temperature cutoff
             ' vertically.
-            dL.DrawLine(Toreak, CSng(Lo / Tall * (yN(0) - Tyalby)), Ht, CSng(Lo / Tall * (yN(0) - Tyalby)), 0)
+            gx.DrawLine(RedPen, CSng(Wd / TSpan * (yN(0) - TFirst)), Ht, CSng(Wd / TSpan * (yN(0) - TFirst)), 0)
 
             For Each sWell In sWells
                 pl = CInt(sWell) - 1
                 For i = 0 To Hi - 10
                     ' Temperature(1) maps to x=0 and the temperature ten samples before the end
                     ' maps to x=994. The loop stops ten samples short to stay within that range.
-                    dL.DrawLine(p, CSng(Lo / Tall * (Temperature(i) - Tyalby)), Ht - (MeltData(i, pl) * sngScale), CSng(Lo / Tall * (Temperature(i + 1) - Tyalby)), Ht - (MeltData(i + 1, pl) * sngScale))
+                    gx.DrawLine(p, CSng(Wd / TSpan * (Temperature(i) - TFirst)), Ht - (MeltData(i, pl) * sngScale), CSng(Wd / TSpan * (Temperature(i + 1) - TFirst)), Ht - (MeltData(i + 1, pl) * sngScale))
                 Next
             Next
 
@@ -723,7 +716,7 @@ Partial Public Class Melting_Curve
             Dim shown As Image = pbMeltCurve.Image
             pbMeltCurve.Image = btm
             If shown IsNot Nothing AndAlso shown IsNot btm Then shown.Dispose()
-            dL.Dispose() : p.Dispose() : Toreak.Dispose()
+            gx.Dispose() : p.Dispose() : RedPen.Dispose()
         Catch ex As Exception
 
         End Try

@@ -11,13 +11,12 @@ Partial Public Class Melting_Curve
         Try
             Dim i As Integer
             Dim j As Integer
-            Dim k As Integer
             Dim Well() As String
             Dim well1 As String
             Dim Cutoffs() As Single
             Dim g As Graphics
             Dim p2 As Pen
-            Dim w As Integer
+            Dim pgHeight As Integer
             Dim h As Integer
             Dim GraphColour As Color
             Dim firstTemperature As Single
@@ -30,7 +29,7 @@ Partial Public Class Melting_Curve
             pgWidth = 994
             ' The y axis is flipped: a value v is drawn at 633 - v*sngScale, so larger values sit
             ' higher.
-            w = 633
+            pgHeight = 633
             firstTemperature = Temperature(1)
             lastTemperature = Temperature(Temperature.GetUpperBound(0) - 10)
             ' This is now the temperature span of the axis. For example, a first reading of 60 and
@@ -48,25 +47,23 @@ Partial Public Class Melting_Curve
             ' Drops one wrapping character at each end, then splits on ':' into 1-based well
             ' numbers.
             Well = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2).Split(":"c)
-
-            k = Well.GetUpperBound(0)
             X_Y_Scale(g, lastTemperature, firstTemperature)
-            Dim pGrey As New Pen(Color.Red, 1)
+            Dim pRed As New Pen(Color.Red, 1)
 
             ' Horizontal red line at the value Cutoffs(1) and vertical red line at the temperature
             ' Cutoffs(0), both using the same scaling as the curves.
-            g.DrawLine(pGrey, &H0, w - (Cutoffs(1) * sngScale), pgWidth, w - (Cutoffs(1) * sngScale))
-            g.DrawLine(pGrey, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), w, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), &H0)
+            g.DrawLine(pRed, 0, pgHeight - (Cutoffs(1) * sngScale), pgWidth, pgHeight - (Cutoffs(1) * sngScale))
+            g.DrawLine(pRed, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), pgHeight, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), 0)
             For Each well1 In Well
                 ' The well numbers are 1-based, while the MeltData column and the sTF last index
                 ' are 0-based.
                 j = CInt(well1) - 1
                 For i = 0 To h - 10
-                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature), w - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature), w - (MeltData(i + 1, j) * sngScale))
+                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature), pgHeight - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature), pgHeight - (MeltData(i + 1, j) * sngScale))
                 Next
             Next
 
-            g.Dispose() : p2.Dispose() : pGrey.Dispose()
+            g.Dispose() : p2.Dispose() : pRed.Dispose()
             Return btm
         Catch ex As Exception
 
@@ -87,7 +84,7 @@ Partial Public Class Melting_Curve
             Dim well1 As String
             Dim Cutoffs() As Single
             Dim p2 As Pen
-            Dim w As Integer
+            Dim pgHeight As Integer
             Dim h As Integer
             Dim firstTemperature As Single
             Dim lastTemperature As Single
@@ -95,7 +92,7 @@ Partial Public Class Melting_Curve
             h = MeltData.GetUpperBound(0)
             'Determine first and last temperature readings so the graph fits properly
             pgWidth = 994
-            w = 633
+            pgHeight = 633
             firstTemperature = Temperature(1)
             lastTemperature = Temperature(Temperature.GetUpperBound(0) - 10)
             lastTemperature = lastTemperature - firstTemperature
@@ -109,20 +106,20 @@ Partial Public Class Melting_Curve
 
             ' Collects this set's slot-6 temperatures and values in well order for StatsMAD, which
             ' runs before any curve is drawn.
-            Dim fromTrmmedTemp(k) As Single
-            Dim fromTrmmedCurve(k) As Single
+            Dim peakTemperature(k) As Single
+            Dim peakHeight(k) As Single
             j = 0
             For Each well1 In Well
-                fromTrmmedTemp(j) = sTF(6, 0, CInt(well1) - 1)
-                fromTrmmedCurve(j) = sTF(6, 1, CInt(well1) - 1)
+                peakTemperature(j) = sTF(6, 0, CInt(well1) - 1)
+                peakHeight(j) = sTF(6, 1, CInt(well1) - 1)
                 j = j + 1
             Next
-            StatsMAD(fromTrmmedTemp, fromTrmmedCurve, 0, 0, 0, False, SetIndex)
+            StatsMAD(peakTemperature, peakHeight, 0, 0, 0, False, SetIndex)
 
             p2 = New Pen(SetsColour(SetIndex), 1)
-            Dim pGrey As New Pen(Color.Red, 1)
-            g.DrawLine(pGrey, &H0, w - (Cutoffs(1) * sngScale), pgWidth, w - (Cutoffs(1) * sngScale))
-            g.DrawLine(pGrey, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), w, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), &H0)
+            Dim pRed As New Pen(Color.Red, 1)
+            g.DrawLine(pRed, 0, pgHeight - (Cutoffs(1) * sngScale), pgWidth, pgHeight - (Cutoffs(1) * sngScale))
+            g.DrawLine(pRed, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), pgHeight, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), 0)
 
             For Each well1 In Well
                 j = CInt(well1) - 1
@@ -130,11 +127,11 @@ Partial Public Class Melting_Curve
                     ' Each curve is moved left by its peak temperature minus sngAveX. A peak at 82
                     ' with sngAveX 80 is drawn 2 degrees left. A well whose slot 6 is zero is
                     ' shifted by sngAveX.
-                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature - (sTF(6, 0, j) - sngAveX)), w - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature - (sTF(6, 0, j) - sngAveX)), w - (MeltData(i + 1, j) * sngScale))
+                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature - (sTF(6, 0, j) - sngAveX)), pgHeight - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature - (sTF(6, 0, j) - sngAveX)), pgHeight - (MeltData(i + 1, j) * sngScale))
                 Next
             Next
 
-            p2.Dispose() : pGrey.Dispose()
+            p2.Dispose() : pRed.Dispose()
             Return btm
         Catch ex As Exception
             Return btm
@@ -154,7 +151,7 @@ Partial Public Class Melting_Curve
             Dim well1 As String
             Dim Cutoffs() As Single
             Dim p2 As Pen
-            Dim w As Integer
+            Dim pgHeight As Integer
             Dim h As Integer
             Dim SetIndex As Integer
             Dim firstTemperature As Single
@@ -163,7 +160,7 @@ Partial Public Class Melting_Curve
             h = MeltData.GetUpperBound(0)
             'Determine first and last temperature readings so the graph fits properly
             pgWidth = 994
-            w = 633
+            pgHeight = 633
             SetIndex = GetSetIndex()
             firstTemperature = Temperature(1)
             lastTemperature = Temperature(Temperature.GetUpperBound(0) - 10)
@@ -176,29 +173,29 @@ Partial Public Class Melting_Curve
 
             k = Well.GetUpperBound(0)
 
-            Dim fromTrmmedTemp(k) As Single
-            Dim fromTrmmedCurve(k) As Single
+            Dim peakTemperature(k) As Single
+            Dim peakHeight(k) As Single
             j = 0
             For Each well1 In Well
-                fromTrmmedTemp(j) = sTF(6, 0, CInt(well1) - 1)
-                fromTrmmedCurve(j) = sTF(6, 1, CInt(well1) - 1)
+                peakTemperature(j) = sTF(6, 0, CInt(well1) - 1)
+                peakHeight(j) = sTF(6, 1, CInt(well1) - 1)
                 j = j + 1
             Next
-            StatsMAD(fromTrmmedTemp, fromTrmmedCurve, 0, 0, 0, False, SetIndex)
+            StatsMAD(peakTemperature, peakHeight, 0, 0, 0, False, SetIndex)
 
             p2 = New Pen(SetsColour(SetIndex), 1)
-            Dim pGrey As New Pen(Color.Red, 1)
-            g.DrawLine(pGrey, &H0, w - (Cutoffs(1) * sngScale), pgWidth, w - (Cutoffs(1) * sngScale))
-            g.DrawLine(pGrey, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), w, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), &H0)
+            Dim pRed As New Pen(Color.Red, 1)
+            g.DrawLine(pRed, 0, pgHeight - (Cutoffs(1) * sngScale), pgWidth, pgHeight - (Cutoffs(1) * sngScale))
+            g.DrawLine(pRed, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), pgHeight, pgWidth / lastTemperature * (Cutoffs(0) - firstTemperature), 0)
 
             For Each well1 In Well
                 j = CInt(well1) - 1
                 For i = 0 To h - 10
-                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature - (sTF(6, 0, j) - sngAveX)), w - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature - (sTF(6, 0, j) - sngAveX)), w - (MeltData(i + 1, j) * sngScale))
+                    g.DrawLine(p2, pgWidth / lastTemperature * (Temperature(i) - firstTemperature - (sTF(6, 0, j) - sngAveX)), pgHeight - (MeltData(i, j) * sngScale), pgWidth / lastTemperature * (Temperature(i + 1) - firstTemperature - (sTF(6, 0, j) - sngAveX)), pgHeight - (MeltData(i + 1, j) * sngScale))
                 Next
             Next
 
-            p2.Dispose() : pGrey.Dispose()
+            p2.Dispose() : pRed.Dispose()
             Return True
         Catch ex As Exception
             Return False
@@ -358,10 +355,8 @@ Partial Public Class Melting_Curve
 
     Private Function GetSetIndex(ByVal strSetName As String) As Integer
         Dim i As Integer
-        Dim SelectedSet As String
-        SelectedSet = strSetName
         For i = 0 To 95
-            If SelectedSet = SetsName(i) Then
+            If strSetName = SetsName(i) Then
                 Return i
             End If
         Next

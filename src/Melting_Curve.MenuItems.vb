@@ -12,7 +12,7 @@ Partial Public Class Melting_Curve
     Friend WithEvents tCycle As System.Windows.Forms.Timer
     Friend WithEvents miAutoCycle As System.Windows.Forms.MenuItem
     Friend WithEvents miCycleView As System.Windows.Forms.MenuItem
-    Friend WithEvents miCycleManuel As System.Windows.Forms.MenuItem
+    Friend WithEvents miCycleManual As System.Windows.Forms.MenuItem
     Friend WithEvents BtnPrevious As System.Windows.Forms.Button
     Friend WithEvents btnNext As System.Windows.Forms.Button
     Friend WithEvents miShowShoulder As System.Windows.Forms.MenuItem

@@ -22,17 +22,17 @@ Partial Public Class Melting_Curve
                     ' Converts the click height to fluorescence units. The height from the bottom
                     ' is scaled to the 633-pixel canvas and divided by sngScale. Example: Height
                     ' 633, Y 333, sngScale 0.5 gives 300 / 0.5 = 600.
-                    SetSCutoff(GetSetIndex, 1) = CSng(((pbMeltCurve.Height - e.Y) * (633 / pbMeltCurve.Height) / sngScale))
+                    SetsCutoff(GetSetIndex, 1) = CSng(((pbMeltCurve.Height - e.Y) * (633 / pbMeltCurve.Height) / sngScale))
                 ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
                     bdFdTCutOff = False
-                    Dim Tot As Single
-                    Dim Let1 As Single = Temperature(1)
-                    Dim Let2 As Single = Temperature(Temperature.GetUpperBound(0) - 10)
-                    Tot = Let2 - Let1
+                    Dim TSpan As Single
+                    Dim TFirst As Single = Temperature(1)
+                    Dim TLast As Single = Temperature(Temperature.GetUpperBound(0) - 10)
+                    TSpan = TLast - TFirst
                     ' Maps X linearly onto Temperature(1) up to the temperature ten points below
                     ' the end, rounded to two decimals. Example: 40 to 90 with a click at
                     ' mid-width gives 65.
-                    SetSCutoff(GetSetIndex, 0) = CSng(Math.Round(Let1 + Tot * (e.X / pbMeltCurve.Width), 2))
+                    SetsCutoff(GetSetIndex, 0) = CSng(Math.Round(TFirst + TSpan * (e.X / pbMeltCurve.Width), 2))
                 Else
                     Exit Sub
                 End If
@@ -105,23 +105,23 @@ Partial Public Class Melting_Curve
             ix = CInt((ix * (pbMeltCurve.Width / 994)))
             iy = CInt((iy * (pbMeltCurve.Height / 633)))
 
-            Dim TempMin, BinMax, TempMax, BinMin As Single
+            Dim TempMin, HeightMax, TempMax, HeightMin As Single
             Dim V, H, VH, HH As Single
             Dim OriginT, OriginF, TMin, TMax As Single
 
             ' These fractions are measured from the right and bottom edges: 0 at the right or
             ' bottom, 1 at the left or top.
             TempMin = CSng((pbMeltCurve.Width - iex) / pbMeltCurve.Width)
-            BinMin = CSng((pbMeltCurve.Height - iey) / pbMeltCurve.Height)
+            HeightMin = CSng((pbMeltCurve.Height - iey) / pbMeltCurve.Height)
 
             TempMax = CSng((pbMeltCurve.Width - ix) / pbMeltCurve.Width)
-            BinMax = CSng((pbMeltCurve.Height - iy) / pbMeltCurve.Height)
+            HeightMax = CSng((pbMeltCurve.Height - iy) / pbMeltCurve.Height)
 
             VH = TempMax + CSng(((TempMin - TempMax) / 2))
-            HH = BinMax + CSng(((BinMin - BinMax) / 2))
+            HH = HeightMax + CSng(((HeightMin - HeightMax) / 2))
             ' Math.Abs keeps the half-extents positive whichever way the box was dragged.
             V = CSng(Math.Abs(CType((VH - TempMax), Double)))
-            H = CSng(Math.Abs(CType((HH - BinMax), Double)))
+            H = CSng(Math.Abs(CType((HH - HeightMax), Double)))
 
             TMin = Temperature(1)
             TMax = Temperature(Temperature.GetUpperBound(0) - 10)
@@ -244,7 +244,7 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub mmAllFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mmAllFile.Click
-        Dim strData As String
+        Dim strFile As String
         Dim g As Graphics
         Dim Message As String = ""
         Dim btm As New Bitmap(1, 1, Drawing.Imaging.PixelFormat.Format32bppArgb)
@@ -260,12 +260,12 @@ Partial Public Class Melting_Curve
         ' followed by blank lines. The output is tab-separated text saved with an .xls name.
         Message = Get_File_Names() & "Summary" & ControlChars.NewLine & tempPlate.Replace(";", "") & ControlChars.NewLine & Message
         Try
-            strData = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save score to file", "Text excel file (*.xls)|*.xls")
+            strFile = FileAccessClass.FileString(FileAccessClass.FileJob.SaveAs, "Save score to file", "Text excel file (*.xls)|*.xls")
             ' FileString returns "Cancel" or an empty string when the user backs out.
-            If strData = "Cancel" Or strData = "" Then
+            If strFile = "Cancel" Or strFile = "" Then
                 Exit Sub
             End If
-            Dim writer As New StreamWriter(strData, False)
+            Dim writer As New StreamWriter(strFile, False)
             writer.WriteLine(Message)
             writer.Close()
         Catch ex As Exception
@@ -390,7 +390,7 @@ Partial Public Class Melting_Curve
         Exit Sub
     End Sub
 
-    Private Sub SetStringence(ByVal setIndex As Integer)
+    Private Sub SetStringency(ByVal setIndex As Integer)
         ' An index of -1 means no set is selected.
         If setIndex = -1 Then Exit Sub
         Dim item As MenuItem
@@ -447,13 +447,13 @@ Partial Public Class Melting_Curve
         Try
             Dim btm As New Bitmap(1, 1, Imaging.PixelFormat.Format32bppArgb)
             Dim g As Graphics = Graphics.FromImage(btm)
-            Dim F_Filess() As String = Directory.GetFiles(strDir, "*.unc")
-            Dim F_FilesP() As String = Directory.GetFiles(strDir, "*.pla")
+            Dim UncFiles() As String = Directory.GetFiles(strDir, "*.unc")
+            Dim PlaFiles() As String = Directory.GetFiles(strDir, "*.pla")
 
             ' Every plate setup in a folder is run against every data file in the same folder.
             ' Subfolders are handled the same way, each with only its own files.
-            For Each PFile As String In F_FilesP
-                For Each FFile As String In F_Filess
+            For Each PFile As String In PlaFiles
+                For Each FFile As String In UncFiles
                     DataFileName = FFile
 
                     Dim Message, strFile As String
@@ -479,10 +479,9 @@ Partial Public Class Melting_Curve
                             If SetsWells(i).Length > 1 Then Message += Create_Set(i, True, g, btm) & ControlChars.NewLine & ControlChars.NewLine & ControlChars.NewLine
                         Next i
                         Try
-                            Dim tmp As String = IO.Path.GetFileName(PlateFileName)
                             ' The result sits beside the data file. Example: C:\d\run1.unc with
                             ' p.pla gives C:\d\run1.unc-p.pla.xls.
-                            strFile = DataFileName & "-" & tmp & ".xls"
+                            strFile = DataFileName & "-" & IO.Path.GetFileName(PlateFileName) & ".xls"
                             Dim writer As New StreamWriter(strFile, False)
                             writer.WriteLine(Message)
                             writer.Close()
@@ -542,18 +541,18 @@ Partial Public Class Melting_Curve
 
 
     Private Sub OpenFile(ByVal Job As FileFunction)
-        Dim strData As String
+        Dim strFile As String
         Try
-            strData = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "open plate setup", "Plate setup (*.pla)|*.pla")
-            If strData = "Cancel" Or strData = "" Then
+            strFile = FileAccessClass.FileString(FileAccessClass.FileJob.Open, "open plate setup", "Plate setup (*.pla)|*.pla")
+            If strFile = "Cancel" Or strFile = "" Then
                 Exit Sub
             End If
-            Dim reader As New StreamReader(strData)
-            Dim dataFile As String = reader.ReadToEnd()
+            Dim reader As New StreamReader(strFile)
+            Dim plateText As String = reader.ReadToEnd()
             reader.Close()
-            PlateSetUpOpen(dataFile)
+            PlateSetUpOpen(plateText)
             ' The path is kept only after the file has been parsed.
-            Me.PlateFileName = strData
+            Me.PlateFileName = strFile
             GET_SET_Sets(False)
         Catch ex As Exception
             MsgBox("Could not read from file: " & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
@@ -580,8 +579,8 @@ Partial Public Class Melting_Curve
                 & SetsControls(iter) & ControlChars.Tab & SetsColour(iter).ToArgb _
                 & ControlChars.Tab & SetsDeviation(iter, 0).ToString _
                 & ControlChars.Tab & SetsDeviation(iter, 1).ToString & ControlChars.Tab _
-                & SetSCutoff(iter, 0).ToString & ControlChars.Tab _
-                & SetSCutoff(iter, 1).ToString & ControlChars.Tab & strAnalyse _
+                & SetsCutoff(iter, 0).ToString & ControlChars.Tab _
+                & SetsCutoff(iter, 1).ToString & ControlChars.Tab & strAnalyse _
                 & ControlChars.Tab & XYfactor(iter, 0) & ControlChars.Tab _
                 & XYfactor(iter, 1) & ControlChars.NewLine
             End If
@@ -591,15 +590,14 @@ Partial Public Class Melting_Curve
     Private Sub PlateSetUpOpen(ByVal info As String)
         ' Line feeds are removed and lines split on carriage returns, so CRLF text parses line by
         ' line.
-        Dim Info1 As String = info.Replace(ControlChars.Lf, "")
         Dim iter As Integer
-        Dim tmpStr() As String = Info1.Split(ControlChars.Cr)
+        Dim Lines() As String = info.Replace(ControlChars.Lf, "").Split(ControlChars.Cr)
 
-        ' Sets missing from the file go back to defaults. SetSCutoff, SetsAnalyse and XYfactor are
+        ' Sets missing from the file go back to defaults. SetsCutoff, SetsAnalyse and XYfactor are
         ' not touched by Clear_Plate.
         Clear_Plate()
 
-        For Each strValue As String In tmpStr
+        For Each strValue As String In Lines
             Dim strData As String() = strValue.Split(ControlChars.Tab)
             If strData.Length > 1 Then
                 Try
@@ -613,15 +611,15 @@ Partial Public Class Melting_Curve
                     SetsColour(iter) = GetThisColour(strData(5))
                     SetsDeviation(iter, 0) = CSng(strData(6))
                     SetsDeviation(iter, 1) = CSng(strData(7))
-                    SetSCutoff(iter, 0) = CSng(strData(8))
-                    SetSCutoff(iter, 1) = CSng(strData(9))
+                    SetsCutoff(iter, 0) = CSng(strData(8))
+                    SetsCutoff(iter, 1) = CSng(strData(9))
                     Dim i As Integer = 0
-                    Dim ii() As String = strData(10).Split(":"c)
-                    For Each dd As String In ii
+                    Dim Flags() As String = strData(10).Split(":"c)
+                    For Each Flag As String In Flags
                         ' Extra analysis flags beyond the array bound are ignored. Missing ones
                         ' leave the current values.
                         If i <= SetsAnalyse.GetUpperBound(1) Then
-                            SetsAnalyse(iter, i) = CBool(dd)
+                            SetsAnalyse(iter, i) = CBool(Flag)
                             i = i + 1
                         End If
                     Next
@@ -642,12 +640,8 @@ Partial Public Class Melting_Curve
         Next
     End Sub
     Private Function GetThisColour(ByVal name As String) As Color
-        Dim color1 As Color
-        Dim ii As Integer
-        ii = CInt(name)
         ' The value is the signed integer from ToArgb. Opaque white, for example, is -1.
-        color1 = Color.FromArgb(ii)
-        Return color1
+        Return Color.FromArgb(CInt(name))
     End Function
 
     Private Sub SaveFile(ByVal job As FileFunction, ByVal SaveAs As Boolean)

@@ -6,26 +6,26 @@ Partial Public Class Melting_Curve
         Dim Y1 As Single, Y2 As Single
         Dim Sc As Integer, R As Integer, i As Integer, all As Integer
         Dim PenV As Pen
-        Dim X As Single, TCat As String
-        Dim strVal As String, Split() As String, ControlID As Integer
+        Dim X As Single
+        Dim strVal As String, WellList() As String, iLast As Integer
         Dim SetIndex As Integer
-        Dim X1 As Single, X2 As Single, tempPlotWidth As Single
+        Dim X1 As Single, X2 As Single, TFirst As Single
         SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
 
         ' Set well lists are stored as ":3:7:12:"; removing the first and last character leaves
         ' "3:7:12" for the split.
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
-        Dim MinTarget As Single
+        Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        Split = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(CType(":", Char)) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
         R = 633 'Picture 1 Y value
-        tempPlotWidth = Temperature(1)
+        TFirst = Temperature(1)
         ' This index needs at least 11 temperatures; the plot spans Temperature(1) to the
         ' eleventh-last value.
-        MinTarget = Temperature(Temperature.GetUpperBound(0) - 10)
+        TSpan = Temperature(Temperature.GetUpperBound(0) - 10)
 
         If Xrange = 0 Then
             Try
@@ -61,11 +61,11 @@ Partial Public Class Melting_Curve
         X1 = tempC - Xrange
         X2 = tempC + Xrange
 
-        MinTarget -= tempPlotWidth
+        TSpan -= TFirst
 
         ' Maps temperature to pixels across 994 px; e.g. span 60 to 95 and X1 = 80 gives 994 / 35
         ' * 20, about 568. Y grows downward from 633, so the top edge uses Y2.
-        g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        g.DrawRectangle(PenV, Sc / TSpan * (X1 - TFirst), R - (Y2 * sngScale), Sc / TSpan * Xrange * 2, Yrange * sngScale * 2)
         PenV.Dispose()
         pbMeltCurve.Image = btm
 
@@ -81,14 +81,14 @@ Partial Public Class Melting_Curve
                 Exit Sub
         End Select
 
-        ControlID = Split.GetUpperBound(0)
+        iLast = WellList.GetUpperBound(0)
 
         Dim Well As String, Xmad() As Single, Ymad() As Single
 
-        ReDim Xmad(ControlID), Ymad(ControlID)
+        ReDim Xmad(iLast), Ymad(iLast)
 
         all = 0
-        For Each Well In Split
+        For Each Well In WellList
             Xmad(all) = sTF(6, 0, CInt(Well) - 1)
             Ymad(all) = sTF(6, 1, CInt(Well) - 1)
             all += 1
@@ -97,10 +97,9 @@ Partial Public Class Melting_Curve
         StatsMAD(Xmad, Ymad, 0, Nothing, Nothing, False, SetIndex)
         X = sngAveX
 
-        For Each Well In Split
+        For Each Well In WellList
             ' R held the pixel baseline for drawing; from here on it is the zero-based well index.
             R = CInt(Well) - 1
-            TCat = SetsWellName(R)
             i = 0
             Do
                 ' Each of the six peak slots is shifted by how far this well's reference peak
@@ -131,22 +130,21 @@ Partial Public Class Melting_Curve
         Dim Y1 As Single, Y2 As Single
         Dim Sc As Integer, R As Integer, i As Integer
         Dim PenV As Pen
-        Dim TCat As String
-        Dim strVal As String, Split() As String
+        Dim strVal As String, WellList() As String
         Dim SetIndex As Integer
-        Dim X1 As Single, X2 As Single, tempPlotWidth As Single
+        Dim X1 As Single, X2 As Single, TFirst As Single
 
         SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
-        Dim MinTarget As Single
+        Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        Split = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(CType(":", Char)) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
         R = 633 'Picture 1 Y value
-        tempPlotWidth = Temperature(1)
-        MinTarget = Temperature(Temperature.GetUpperBound(0) - 10)
+        TFirst = Temperature(1)
+        TSpan = Temperature(Temperature.GetUpperBound(0) - 10)
 
         If Xrange = 0 Then
             Try
@@ -178,9 +176,9 @@ Partial Public Class Melting_Curve
         X1 = tempC - Xrange
         X2 = tempC + Xrange
 
-        MinTarget -= tempPlotWidth
+        TSpan -= TFirst
 
-        g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        g.DrawRectangle(PenV, Sc / TSpan * (X1 - TFirst), R - (Y2 * sngScale), Sc / TSpan * Xrange * 2, Yrange * sngScale * 2)
         PenV.Dispose()
         pbMeltCurve.Image = btm
 
@@ -196,9 +194,8 @@ Partial Public Class Melting_Curve
 
         Dim Well As String
 
-        For Each Well In Split
+        For Each Well In WellList
             R = CInt(Well) - 1
-            TCat = SetsWellName(R)
             i = 0
             Do
                 ' Shoulders are tested at their stored positions, with no shift to the set average
@@ -226,22 +223,22 @@ Partial Public Class Melting_Curve
         Dim Y1 As Single, Y2 As Single
         Dim Sc As Integer, R As Integer, i As Integer, all As Integer
         Dim PenV As Pen
-        Dim X As Single, TCat As String
-        Dim strVal As String, Split() As String, ControlID As Integer
+        Dim X As Single
+        Dim strVal As String, WellList() As String, iLast As Integer
         Dim SetIndex As Integer
-        Dim X1 As Single, X2 As Single, tempPlotWidth As Single
+        Dim X1 As Single, X2 As Single, TFirst As Single
         SetIndex = GetSetIndex() : If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
 
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
-        Dim MinTarget As Single
+        Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        Split = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(CType(":", Char)) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
         R = 633 'Picture 1 Y value
-        tempPlotWidth = Temperature(1)
-        MinTarget = Temperature(Temperature.GetUpperBound(0) - 10)
+        TFirst = Temperature(1)
+        TSpan = Temperature(Temperature.GetUpperBound(0) - 10)
 
         If Xrange = 0 Then
             Try
@@ -273,9 +270,9 @@ Partial Public Class Melting_Curve
         X1 = tempC - Xrange
         X2 = tempC + Xrange
 
-        MinTarget -= tempPlotWidth
+        TSpan -= TFirst
 
-        g.DrawRectangle(PenV, Sc / MinTarget * (X1 - tempPlotWidth), R - (Y2 * sngScale), Sc / MinTarget * Xrange * 2, Yrange * sngScale * 2)
+        g.DrawRectangle(PenV, Sc / TSpan * (X1 - TFirst), R - (Y2 * sngScale), Sc / TSpan * Xrange * 2, Yrange * sngScale * 2)
         PenV.Dispose()
         pbMeltCurve.Image = btm
 
@@ -289,14 +286,14 @@ Partial Public Class Melting_Curve
                 Exit Sub
         End Select
 
-        ControlID = Split.GetUpperBound(0)
+        iLast = WellList.GetUpperBound(0)
 
         Dim Well As String, Xmad() As Single, Ymad() As Single
 
-        ReDim Xmad(ControlID), Ymad(ControlID)
+        ReDim Xmad(iLast), Ymad(iLast)
 
         all = 0
-        For Each Well In Split
+        For Each Well In WellList
             Xmad(all) = sTF(6, 0, CInt(Well) - 1)
             Ymad(all) = sTF(6, 1, CInt(Well) - 1)
             all += 1
@@ -305,9 +302,8 @@ Partial Public Class Melting_Curve
         StatsMAD(Xmad, Ymad, 0, Nothing, Nothing, False, SetIndex)
         X = sngAveX
 
-        For Each Well In Split
+        For Each Well In WellList
             R = CInt(Well) - 1
-            TCat = SetsWellName(R)
             i = 0
             Do
                 Xn = sTF(i, 0, R) - (sTF(6, 0, R) - X)
@@ -322,9 +318,8 @@ Partial Public Class Melting_Curve
             Loop Until i > 5
         Next
 
-        For Each Well In Split
+        For Each Well In WellList
             R = CInt(Well) - 1
-            TCat = SetsWellName(R)
             i = 0
             Do
                 Xn = ssX(R, i)
@@ -352,27 +347,27 @@ Partial Public Class Melting_Curve
     Private Sub ProduceSet(ByVal SetIndex As Integer, ByVal ControlID As Integer, ByVal Xrange As Single, ByVal Yrange As Single)
         If SetIndex = -1 Or Temperature.Length < 11 Then Exit Sub
         Dim ConID As Integer, Pos As Integer, all As Integer
-        Dim strVal As String, Split() As String, Target As Integer
-        Dim MinTarget As Single, MaxTarget As Single
+        Dim strVal As String, WellList() As String, Target As Integer
+        Dim TFirst As Single, TSpan As Single
         Dim dXn() As Single, Xn As Single, dYn() As Single, Yn As Single, X As Single
 
-        Dim CID As String, Well As String
-        Dim FI1 As String, FI2 As String
+        Dim Well As String
+        Dim InX As String, InY As String
 
-        MinTarget = Temperature(1)
-        MaxTarget = Temperature(Temperature.GetUpperBound(0) - 10)
-        MaxTarget -= MinTarget
+        TFirst = Temperature(1)
+        TSpan = Temperature(Temperature.GetUpperBound(0) - 10)
+        TSpan -= TFirst
 
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim Output() As String
-        Split = Wells.Split(CType(":", Char))
-        Pos = Split.GetUpperBound(0)
+        WellList = Wells.Split(CType(":", Char))
+        Pos = WellList.GetUpperBound(0)
         ' ConID is the plate well number of the control, one-based like every entry in the list.
-        ConID = CInt(Split(ControlID))
+        ConID = CInt(WellList(ControlID))
         ReDim dXn(Pos), dYn(Pos), Output(Pos)
 
         all = 0
-        For Each Well In Split
+        For Each Well In WellList
             ' Each Output entry starts as the well name plus a tab, and every tested slot then
             ' adds two In/Out tags.
             Output(all) &= SetsWellName(CInt(Well) - 1) & vbTab
@@ -382,7 +377,7 @@ Partial Public Class Melting_Curve
         Array.Clear(dXn, 0, dXn.Length) : Array.Clear(dYn, 0, dYn.Length)
 
         all = 0
-        For Each Well In Split
+        For Each Well In WellList
             dXn(all) = sTF(6, 0, CInt(Well) - 1)
             dYn(all) = sTF(6, 1, CInt(Well) - 1)
             all += 1
@@ -394,7 +389,7 @@ Partial Public Class Melting_Curve
         Do
             Array.Clear(dXn, 0, dXn.Length) : Array.Clear(dYn, 0, dYn.Length)
             all = 0
-            For Each Well In Split
+            For Each Well In WellList
                 dXn(all) = sTF(Target, 0, CInt(Well) - 1) - (sTF(6, 0, CInt(Well) - 1) - X)
                 dYn(all) = sTF(Target, 1, CInt(Well) - 1)
                 all += 1
@@ -414,7 +409,7 @@ Partial Public Class Melting_Curve
                 ' A control value below Temperature(1) means no peak in this slot, so the window
                 ' is centred on zero, using Xrange on both axes; wells with an empty slot were set
                 ' to 0 and so fall inside it.
-                If sngAveX < MinTarget Then
+                If sngAveX < TFirst Then
                     sXm = -Xrange : sXp = Xrange : sYp = Xrange : sYm = -Xrange
                 Else
                     sXm = Xn - Xrange : sXp = Xn + Xrange : sYm = Yn - Yrange : sYp = Yn + Yrange
@@ -423,7 +418,7 @@ Partial Public Class Melting_Curve
             Xn = 0 : Yn = 0 : all = 0
 
             If Target <> 5 Then
-                For Each Well In Split
+                For Each Well In WellList
                     If sTF(Target, 0, CInt(Well) - 1) = 0 Then
                         dXn(all) = 0
                     Else
@@ -432,37 +427,36 @@ Partial Public Class Melting_Curve
                     dYn(all) = sTF(Target, 1, CInt(Well) - 1)
 
                     If dXn(all) >= sXm And dXn(all) <= sXp Then
-                        FI1 = "In"
+                        InX = "In"
                     Else
-                        FI1 = "Out"
+                        InX = "Out"
                     End If
                     If dYn(all) >= sYm And dYn(all) <= sYp Then
-                        FI2 = "In"
+                        InY = "In"
                     Else
-                        FI2 = "Out"
+                        InY = "Out"
                     End If
-                    Output(all) = Output(all) & FI1 & FI2
+                    Output(all) = Output(all) & InX & InY
                     all += 1
                 Next
             End If
             Target -= 1
         Loop Until Target < 0
 
-        Dim [CType] As String : strVal = ""
+        Dim strWell As String : strVal = ""
 
         For all = 0 To Output.GetUpperBound(0)
-            [CType] = Split(all) & ":"
+            strWell = WellList(all) & ":"
             If Output(all) <> "" Then
                 ' A well joins the set only if every tested slot came out "InIn"; a single "Out"
                 ' on either axis drops it.
                 If Output(all).IndexOf("Out") = -1 Then
-                    strVal &= [CType]
-                    CID = Output(all).Substring(0, Output(all).IndexOf(ControlChars.Tab)).ToUpper & ":"
+                    strVal &= strWell
                 End If
             End If
         Next
 
-        new_set(strVal, Split(ControlID), Xrange, Yrange)
+        new_set(strVal, WellList(ControlID), Xrange, Yrange)
     End Sub
 
     ''' <summary>
@@ -501,7 +495,7 @@ Partial Public Class Melting_Curve
         ' form ":3:7:".
         SetsWells(SetID) = ":" & Subset
         ' The new set takes its cutoffs from the set selected in cboSets.
-        SetSCutoff(SetID, 1) = SetSCutoff(GetSetIndex, 1) : SetSCutoff(SetID, 0) = SetSCutoff(GetSetIndex, 0)
+        SetsCutoff(SetID, 1) = SetsCutoff(GetSetIndex, 1) : SetsCutoff(SetID, 0) = SetsCutoff(GetSetIndex, 0)
 
         SetsName(SetID) = cboSets.Text & " subset (" & SetID.ToString & ")"
         ' CInt rounds, so any colour index from 0 to the upper bound can come out, the two end

@@ -75,12 +75,12 @@ Partial Public Class Melting_Curve
 
 #Region "Set the scale or picture wihtout changing the Melt Curve"
     Private Sub miOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miOne.Click
-        Dim w As MenuItem
+        Dim item As MenuItem
 
         ' Unchecks every sibling so only the chosen scale stays checked.
-        For Each w In CType(sender, MenuItem).Parent.MenuItems
-            w.Checked = False
-        Next w
+        For Each item In CType(sender, MenuItem).Parent.MenuItems
+            item.Checked = False
+        Next item
 
         ' sngScale multiplies every vertical pixel value; 0.6 shrinks the curves to 60 percent
         ' of their height.
@@ -91,11 +91,11 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub miPointNine_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miPointNine.Click
-        Dim w As MenuItem
+        Dim item As MenuItem
 
-        For Each w In CType(sender, MenuItem).Parent.MenuItems
-            w.Checked = False
-        Next w
+        For Each item In CType(sender, MenuItem).Parent.MenuItems
+            item.Checked = False
+        Next item
 
         sngScale = 0.9
         miPointNine.Checked = True
@@ -104,11 +104,11 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub miPointEight_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miPointEight.Click
-        Dim w As MenuItem
+        Dim item As MenuItem
 
-        For Each w In CType(sender, MenuItem).Parent.MenuItems
-            w.Checked = False
-        Next w
+        For Each item In CType(sender, MenuItem).Parent.MenuItems
+            item.Checked = False
+        Next item
 
         sngScale = 0.8
         miPointEight.Checked = True
@@ -117,11 +117,11 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub miPointSeven_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miPointSeven.Click
-        Dim w As MenuItem
+        Dim item As MenuItem
 
-        For Each w In CType(sender, MenuItem).Parent.MenuItems
-            w.Checked = False
-        Next w
+        For Each item In CType(sender, MenuItem).Parent.MenuItems
+            item.Checked = False
+        Next item
 
         sngScale = 0.7
         miPointSeven.Checked = True
@@ -130,11 +130,11 @@ Partial Public Class Melting_Curve
     End Sub
 
     Private Sub miPointSix_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miPointSix.Click
-        Dim w As MenuItem
+        Dim item As MenuItem
 
-        For Each w In CType(sender, MenuItem).Parent.MenuItems
-            w.Checked = False
-        Next w
+        For Each item In CType(sender, MenuItem).Parent.MenuItems
+            item.Checked = False
+        Next item
 
         sngScale = 0.6
         miPointSix.Checked = True
@@ -165,18 +165,18 @@ Partial Public Class Melting_Curve
 #End Region
 
 #Region "Draw the drawing scale"
-    Private Sub X_Y_Scale(ByVal g As Graphics, ByVal temp2 As Single, ByVal temp1 As Single)
+    Private Sub X_Y_Scale(ByVal g As Graphics, ByVal TSpan As Single, ByVal TFirst As Single)
         Dim pWT As New Pen(Color.Black, 1)
         Dim ft As New Font("Arial", 10, GraphicsUnit.Point)
         Dim sb As Brush = Brushes.Black
         Dim i As Single
         Dim l As Single
 
-        ' Ticks run from the first whole degree above temp1 up to 100, at x = 994 / temp2 * (i
-        ' - temp1). With temp2 = 40 and temp1 = 55, the 60 degree tick sits at 124.25 pixels.
-        For i = CInt(temp1 + 1) To 100
-            g.DrawLine(pWT, 994 / temp2 * (i - temp1), 623, 994 / temp2 * (i - temp1), 633)
-            g.DrawString(i.ToString, ft, sb, 994 / temp2 * (i - temp1), 618)
+        ' Ticks run from the first whole degree above TFirst up to 100, at x = 994 / TSpan * (i
+        ' - TFirst). With TSpan = 40 and TFirst = 55, the 60 degree tick sits at 124.25 pixels.
+        For i = CInt(TFirst + 1) To 100
+            g.DrawLine(pWT, 994 / TSpan * (i - TFirst), 623, 994 / TSpan * (i - TFirst), 633)
+            g.DrawString(i.ToString, ft, sb, 994 / TSpan * (i - TFirst), 618)
 
         Next i
 
@@ -339,7 +339,7 @@ Partial Public Class Melting_Curve
         Dim iPictureHeight As Integer = 633
         Dim iPictureWidth As Integer = 994
 
-        btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
+        btm = New Bitmap(iPictureWidth, iPictureHeight, Imaging.PixelFormat.Format32bppArgb)
         g = Graphics.FromImage(btm)
         iTick -= 2 'if set to drawing state will still go -1
 
@@ -369,7 +369,7 @@ Partial Public Class Melting_Curve
         Dim iPictureHeight As Integer = 633
         Dim iPictureWidth As Integer = 994
 
-        btm = New Bitmap(994, 633, Imaging.PixelFormat.Format32bppArgb)
+        btm = New Bitmap(iPictureWidth, iPictureHeight, Imaging.PixelFormat.Format32bppArgb)
         g = Graphics.FromImage(btm)
 
         Select Case What_to_draw
@@ -393,7 +393,7 @@ Partial Public Class Melting_Curve
 
     End Sub
 
-    Private Sub miCycleManuel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miCycleManuel.Click
+    Private Sub miCycleManual_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miCycleManual.Click
         miAutoCycle.Checked = False
         BtnPrevious.Enabled = True
         btnNext.Enabled = True
@@ -449,8 +449,8 @@ Partial Public Class Melting_Curve
         Dim sStr As String
 
         Dim sMin As Single
-        Dim sSet() As Single
-        Dim sX(), sY() As Single
+        Dim Cutoffs() As Single
+        Dim PeakX(), PeakY() As Single
         Dim sXx(), sYy() As Single
 
         Dim sWells() As String
@@ -484,16 +484,16 @@ Partial Public Class Melting_Curve
         ' This is about two sample spacings: a 40 degree span over 400 readings gives 0.2
         ' degrees. A shoulder must lie this far past the window's start edge.
         sngTempRange = (sngMaxX / Temperature.Length) * 2
-        sSet = Get_Cutoff_Set(setindex)
+        Cutoffs = Get_Cutoff_Set(setindex)
 
-        ReDim sX((sWells.GetUpperBound(0))), sY((sWells.GetUpperBound(0)))
+        ReDim PeakX((sWells.GetUpperBound(0))), PeakY((sWells.GetUpperBound(0)))
         i = 0
         For Each j2 In sWells
-            sX(i) = sTF(6, 0, CInt(j2) - 1)
-            sY(i) = sTF(6, 1, CInt(j2) - 1)
+            PeakX(i) = sTF(6, 0, CInt(j2) - 1)
+            PeakY(i) = sTF(6, 1, CInt(j2) - 1)
             i += 1
         Next j2
-        StatsMAD(sX, sY, 0, 0, 0, False, setindex)
+        StatsMAD(PeakX, PeakY, 0, 0, 0, False, setindex)
 
         iSet = 0
         Dim pBlack As New Pen(Color.Black, 1)
@@ -513,10 +513,10 @@ Partial Public Class Melting_Curve
                 If sTF(i, 1, i2) >= 0 And sTF(i + 1, 1, i2) >= 0 Then
 
                     For j = 7 To MeltData.GetUpperBound(0) - 10 'MeltData.GetUpperBound(0) - 10 because I need to go past the MaxTemp in order to draw mulitple lines in the graph
-                        ' A point counts only if it lies above the cutoff temperature sSet(0)
-                        ' and the cutoff height sSet(1). It must also fall inside the window
+                        ' A point counts only if it lies above the cutoff temperature Cutoffs(0)
+                        ' and the cutoff height Cutoffs(1). It must also fall inside the window
                         ' between edges i and i+1 of this well in sTF.
-                        If Temperature(j - 4) > sSet(0) And MeltData(j - 4, i2) > sSet(1) And Temperature(j - 4) > sTF(i, 0, i2) And Temperature(j) < sTF(i + 1, 0, i2) Then
+                        If Temperature(j - 4) > Cutoffs(0) And MeltData(j - 4, i2) > Cutoffs(1) And Temperature(j - 4) > sTF(i, 0, i2) And Temperature(j) < sTF(i + 1, 0, i2) Then
                             ' Steepness is |dT/dF| over seven samples, recorded at the fourth
                             ' sample back, near the middle of that span.
                             temp1 = Abs((Temperature(j) - Temperature(j - 7)) / (MeltData(j, i2) - MeltData(j - 7, i2)))
@@ -705,13 +705,13 @@ Partial Public Class Melting_Curve
     Private Sub miCreateSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miCreateSet.Click
         Dim sngRangeTemp As Single
         Dim sngRangeVert As Single
-        Dim sWell, iSet As Integer
+        Dim ControlID, iSet As Integer
 
         ' -1 means no well has been highlighted since the last reset.
         If iTick = -1 Then Exit Sub 'if nothing is selected do not perform selection
 
         ' iTick is a position in the set's well list, not a well number.
-        sWell = iTick
+        ControlID = iTick
         iSet = GetSetIndex() 'count from one up. You want to fit in a new well into the the cutoff, not the set that it might already belong to
 
         Try
@@ -739,7 +739,7 @@ Partial Public Class Melting_Curve
         ' At 5.7 pixels per unit, matching the y axis labels, 2 units become 11.4 pixels.
         sngRangeVert = CType(sngRangeVert * 570 / 100, Single) 'put on the same scale as the drawing (better to do it here once than every time in the loop)
 
-        ProduceSet(iSet, sWell, sngRangeTemp, sngRangeVert)
+        ProduceSet(iSet, ControlID, sngRangeTemp, sngRangeVert)
 
     End Sub
 

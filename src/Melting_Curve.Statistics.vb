@@ -8,9 +8,8 @@ Partial Public Class Melting_Curve
     ''' is returned.
     ''' </summary>
     Private Function Create_Set(ByVal setindex As Integer, ByVal bText As Boolean, ByVal g As Graphics, ByVal btm As Bitmap) As String
-        Dim strWellList As String
         Dim strWells As String
-        Dim Result() As Single
+        Dim Cutoffs() As Single
         Dim intBest As Integer
         Dim strText As String
         Dim f() As Single
@@ -19,17 +18,16 @@ Partial Public Class Melting_Curve
 
         Dim i As Integer
         Dim j As Integer
-        Dim f2 As Single
-        Dim d2 As Single
+        Dim DeviationX As Single
+        Dim DeviationY As Single
 
-        Dim varSplit() As String
-        Dim Ele() As String
-        Dim Ceiling As Single
-        Dim Floor As Single
-        Dim htHight As Single
+        Dim WellList() As String
+        Dim ControlX As Single
+        Dim ControlY As Single
+        Dim RefBrightness As Single
         ' There is one slot per position in the set's well list.
         Dim Deviations(95) As Single
-        Dim Concatinate() As Single
+        Dim BrightnessRatio() As Single
         Dim CrudScore() As Integer
         Dim Tm() As Single
         Dim dfdT() As Single
@@ -39,9 +37,9 @@ Partial Public Class Melting_Curve
         Dim Cent As Pen
         Dim XO As Single
         Dim sngCentre As Single
-        Dim sngDeviation As Single
-        Dim sngDeviation2 As Single
-        Dim WoExtremes() As String
+        Dim sngPointX As Single
+        Dim sngPointY As Single
+        Dim ReportRows() As String
 
         Dim NewCount() As Integer
         Dim Highest As Integer
@@ -50,12 +48,11 @@ Partial Public Class Melting_Curve
         Dim X_limit As Integer = 994
         Dim Y_limit As Integer
         Dim Xrange As Single
-        Dim Use_Blank As Boolean
 
         Dim strTitle As String
-        Dim strColor As String
+        Dim strToken As String
         Dim strItem As String
-        Dim sngTemp As Integer
+        Dim iSlot As Integer
         Dim intControl As Integer
         Dim intOutCount As Integer
 
@@ -68,7 +65,7 @@ Partial Public Class Melting_Curve
 
         Dim strPass As String
         Dim ErrorText As String
-        Dim bln As Boolean
+        Dim bKeep As Boolean
         Dim sngRange As Single
         Dim sngRange2 As Single
 
@@ -76,9 +73,7 @@ Partial Public Class Melting_Curve
         ' here.
         If setindex = -1 Or Temperature.Length < 11 Then Exit Function
 
-        strWellList = SetsWells(setindex)
-        strWells = strWellList
-        Use_Blank = False  'No blank initially.
+        strWells = SetsWells(setindex)
 
         'Initial variables 
         Y_limit = 633
@@ -91,7 +86,7 @@ Partial Public Class Melting_Curve
 
         'Calculate the Pearson factors
         If setindex = -1 Then Exit Function
-        Result = Get_Cutoff_Set(setindex)
+        Cutoffs = Get_Cutoff_Set(setindex)
 
         'Determine pen colors
         ReDim refPen(6)
@@ -108,33 +103,31 @@ Partial Public Class Melting_Curve
 
         'Build information input list
 
-        varSplit = SetsWells(setindex).Substring(1, SetsWells(setindex).Length - 2).Split(":"c)
-        Ele = varSplit
-        HighestIndex = Ele.GetUpperBound(0)  'This is used to determine the highest indexed primer avalible. This is normally 31 but could be modified.
+        WellList = SetsWells(setindex).Substring(1, SetsWells(setindex).Length - 2).Split(":"c)
+        HighestIndex = WellList.GetUpperBound(0)  'This is used to determine the highest indexed primer avalible. This is normally 31 but could be modified.
         ReDim Tm(HighestIndex)
         ReDim f(HighestIndex)
         ReDim dfdT(HighestIndex)
         ReDim d(HighestIndex)
         ' There is one row per well plus two more: the second-to-last row holds column headers and
         ' the last holds the range summary.
-        ReDim WoExtremes(HighestIndex + 2)   'Titles passed to the Text files for writing
+        ReDim ReportRows(HighestIndex + 2)   'Titles passed to the Text files for writing
         ' The extra last slot holds the mean control brightness ratio.
-        ReDim Concatinate(HighestIndex + 1)
+        ReDim BrightnessRatio(HighestIndex + 1)
         ReDim CrudScore(HighestIndex + 1)
         Use_Median = False
-        Dim index As Integer = -1
+        Dim BlankWell As Integer = -1
         ErrorText = ""
         ReDim NewCount(7)
         'Look for a Blank
         If SetsBlank(setindex).Length <> 1 Then
-            index = CInt(SetsBlank(setindex).Replace(":", ""))
+            BlankWell = CInt(SetsBlank(setindex).Replace(":", ""))
             ' Every brightness ratio is divided by this: the blank's brightness, or the faintest
             ' well without a blank.
-            htHight = SetBrightness(index - 1)
-            Use_Blank = True
-            If bText = True Then tempPlate = tempPlate.Replace(";" & SetsWellName(index - 1) & ";", "Set " & (setindex + 1).ToString & "Blank")
+            RefBrightness = SetBrightness(BlankWell - 1)
+            If bText = True Then tempPlate = tempPlate.Replace(";" & SetsWellName(BlankWell - 1) & ";", "Set " & (setindex + 1).ToString & "Blank")
         Else
-            htHight = GetFaintest
+            RefBrightness = FaintestBrightness
         End If
 
         If blnShoulder = True Then
@@ -143,7 +136,7 @@ Partial Public Class Melting_Curve
             Shoulders_Sets(setindex, g, btm, bText)
         End If
         ' The leading tab lines the header columns up after the well-name column.
-        WoExtremes(WoExtremes.GetUpperBound(0) - 1) = WoExtremes(WoExtremes.GetUpperBound(0) - 1) & vbTab
+        ReportRows(ReportRows.GetUpperBound(0) - 1) = ReportRows(ReportRows.GetUpperBound(0) - 1) & vbTab
 
         'Check for Controls
         If SetsControls(setindex).Length <> 1 Then
@@ -151,14 +144,14 @@ Partial Public Class Melting_Curve
             'Which of the peaks is the "odd ball."
             If bText = True Then
                 If strControl.GetUpperBound(0) = 2 Then
-                    WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)) & "Control "
+                    ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)) & "Control "
                 Else
-                    WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)) & "Controls "
+                    ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)) & "Controls "
                 End If
                 For i = 1 To strControl.GetUpperBound(0) - 1
-                    WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)) & SetsWellName(CInt(strControl(i)) - 1) & ", "
+                    ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)) & SetsWellName(CInt(strControl(i)) - 1) & ", "
                 Next i
-                WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)).Substring(0, WoExtremes(WoExtremes.GetUpperBound(0)).Length - 2) & vbTab
+                ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)).Substring(0, ReportRows(ReportRows.GetUpperBound(0)).Length - 2) & vbTab
             End If
             ' The first control's peak count is the reference. A mismatch is only reported in the
             ' title and does not stop the analysis.
@@ -173,11 +166,11 @@ Partial Public Class Melting_Curve
             End If
             ' With controls, the ranges come from these fixed deviations around the control
             ' average, not from the set median.
-            f2 = SetsDeviation(setindex, 0)
-            d2 = SetsDeviation(setindex, 1)
+            DeviationX = SetsDeviation(setindex, 0)
+            DeviationY = SetsDeviation(setindex, 1)
             Use_Median = True
         ElseIf bText Then
-            For Each Temp As String In Ele
+            For Each Temp As String In WellList
                 NewCount(PeakCount(CInt(Temp) - 1)) += 1
             Next
             '
@@ -189,9 +182,9 @@ Partial Public Class Melting_Curve
                     intBest = i 'This is the most common peak number
                 End If
             Next i
-            WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)) & "Median" & vbTab
+            ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)) & "Median" & vbTab
         Else
-            For Each Temp As String In Ele
+            For Each Temp As String In WellList
                 NewCount(PeakCount(CInt(Temp) - 1)) = NewCount(PeakCount(CInt(Temp) - 1)) + 1
             Next
             '
@@ -209,14 +202,14 @@ Partial Public Class Melting_Curve
         ' Build Lists of peak shapes and shades as appropriate.
         '
         i = 0
-        For Each Temp As String In Ele
-            WoExtremes(i) = WoExtremes(i) & SetsWellName(CInt(Temp) - 1)
+        For Each Temp As String In WellList
+            ReportRows(i) = ReportRows(i) & SetsWellName(CInt(Temp) - 1)
             CrudScore(i) = intCrudScore(CInt(Temp) - 1)
             Try
-                Concatinate(i) = SetBrightness(CInt(Temp) - 1) / htHight
+                BrightnessRatio(i) = SetBrightness(CInt(Temp) - 1) / RefBrightness
             Catch ex As Exception
                 ' A failed ratio becomes 1E10 so the well stands far apart in the report.
-                Concatinate(i) = 1.0E+10F
+                BrightnessRatio(i) = 1.0E+10F
             End Try
             i = i + 1
         Next
@@ -226,35 +219,35 @@ Partial Public Class Melting_Curve
         Array.Clear(Tm, 0, Tm.Length)
         Array.Clear(dfdT, 0, dfdT.Length)
         i = 0
-        For Each Temp As String In Ele
+        For Each Temp As String In WellList
             Tm(i) = sTF(6, 0, CInt(Temp) - 1)
             dfdT(i) = sTF(6, 1, CInt(Temp) - 1)
             i = i + 1
         Next
 
         ' The median of the unshifted entry-6 positions of all wells becomes the alignment centre.
-        StatsMAD(Tm, dfdT, 0, Ceiling, Floor, False, setindex)
+        StatsMAD(Tm, dfdT, 0, ControlX, ControlY, False, setindex)
         sngCentre = sngAveX
         'Add contol data to text if necessary
         If SetsControls(setindex).Length <> 1 Then
             strControl = SetsControls(setindex).Split(":"c)
             For i = 1 To strControl.GetUpperBound(0) - 1
                 intControl = CInt(strControl(i))
-                Concatinate(Concatinate.GetUpperBound(0)) = Concatinate(Concatinate.GetUpperBound(0)) + SetBrightness(intControl - 1) / htHight
+                BrightnessRatio(BrightnessRatio.GetUpperBound(0)) = BrightnessRatio(BrightnessRatio.GetUpperBound(0)) + SetBrightness(intControl - 1) / RefBrightness
             Next i
-            Concatinate(Concatinate.GetUpperBound(0)) = Concatinate(Concatinate.GetUpperBound(0)) / (strControl.GetUpperBound(0) - 1)
+            BrightnessRatio(BrightnessRatio.GetUpperBound(0)) = BrightnessRatio(BrightnessRatio.GetUpperBound(0)) / (strControl.GetUpperBound(0) - 1)
         End If
 
         'Run through the process of drawing each curve, one for each temp
-        For sngTemp = 6 To 0 Step -1         'This says to go from 6 DOWN to 0, stepping by -1
+        For iSlot = 6 To 0 Step -1
 
             'Prepare Average X and Y values
-            Array.Clear(Tm, 0, varSplit.Length)
-            Array.Clear(dfdT, 0, varSplit.Length)
+            Array.Clear(Tm, 0, WellList.Length)
+            Array.Clear(dfdT, 0, WellList.Length)
             ReDim f(0)
             ReDim d(0)
             i = 0
-            For Each Temp As String In Ele
+            For Each Temp As String In WellList
                 If PeakCount(CInt(Temp) - 1) = intBest Then
                     ' Wells dropped at an earlier entry are still drawn but no longer enter f and
                     ' d.
@@ -263,9 +256,9 @@ Partial Public Class Melting_Curve
                         ' Each well is shifted by how far its entry-6 position lies from the set
                         ' centre, so all wells share one entry-6 position. Example: centre 80.0,
                         ' the well's entry 6 at 80.5 and entry 3 at 75.2 give an aligned 74.7.
-                        Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
-                        If bText = False Then g.DrawEllipse(refPen(sngTemp), X_limit / Xrange * (Tm(i) - XO), Y_limit - dfdT(i) * sngScale, 2, 2)
+                        Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
+                        If bText = False Then g.DrawEllipse(refPen(iSlot), X_limit / Xrange * (Tm(i) - XO), Y_limit - dfdT(i) * sngScale, 2, 2)
                         ' f and d grow by one slot per well and the value goes into the
                         ' second-to-last slot. One spare trailing zero is always left.
                         ReDim Preserve f(0 To f.Length)
@@ -273,16 +266,16 @@ Partial Public Class Melting_Curve
                         f(f.GetUpperBound(0) - 1) = Tm(i)
                         d(d.GetUpperBound(0) - 1) = dfdT(i)
                     Else
-                        Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
-                        If bText = False Then g.DrawEllipse(refPen(sngTemp), X_limit / Xrange * (Tm(i) - XO), Y_limit - dfdT(i) * sngScale, 2, 2)
+                        Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
+                        If bText = False Then g.DrawEllipse(refPen(iSlot), X_limit / Xrange * (Tm(i) - XO), Y_limit - dfdT(i) * sngScale, 2, 2)
                     End If
                     i = i + 1
                 Else
                     If bText = False Then
-                        sngDeviation = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
-                        sngDeviation2 = sTF(sngTemp, 1, CInt(Temp) - 1)
-                        g.DrawEllipse(refPen(sngTemp), X_limit / Xrange * (sngDeviation - XO), Y_limit - sngDeviation2 * sngScale, 2, 2)
+                        sngPointX = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                        sngPointY = sTF(iSlot, 1, CInt(Temp) - 1)
+                        g.DrawEllipse(refPen(iSlot), X_limit / Xrange * (sngPointX - XO), Y_limit - sngPointY * sngScale, 2, 2)
                     End If
                 End If
             Next
@@ -294,18 +287,18 @@ Partial Public Class Melting_Curve
                 strControl = SetsControls(setindex).Split(":"c)
                 For i = 1 To strControl.GetUpperBound(0) - 1
                     intControl = CInt(strControl(i))
-                    ' Ceiling and Floor become the mean aligned position and mean height of the
+                    ' ControlX and ControlY become the mean aligned position and mean height of the
                     ' controls at this entry. They are reset below so entries do not add up.
-                    Ceiling = Ceiling + (sTF(sngTemp, 0, intControl - 1) - (sTF(6, 0, intControl - 1) - sngCentre))
-                    Floor = Floor + sTF(sngTemp, 1, intControl - 1)
+                    ControlX = ControlX + (sTF(iSlot, 0, intControl - 1) - (sTF(6, 0, intControl - 1) - sngCentre))
+                    ControlY = ControlY + sTF(iSlot, 1, intControl - 1)
                 Next i
                 'Get average
-                Ceiling = Ceiling / (strControl.GetUpperBound(0) - 1)
-                Floor = Floor / (strControl.GetUpperBound(0) - 1)
+                ControlX = ControlX / (strControl.GetUpperBound(0) - 1)
+                ControlY = ControlY / (strControl.GetUpperBound(0) - 1)
             End If
             'Find the deviation
-            If f2 = 0 And d2 = 0 Then 'prepare hight
-                StatsMAD(f, d, 0, Ceiling, Floor, Use_Median, setindex)
+            If DeviationX = 0 And DeviationY = 0 Then 'prepare hight
+                StatsMAD(f, d, 0, ControlX, ControlY, Use_Median, setindex)
 
                 ' This widens the box to mean ± 3 sd, but only when the sd is a finite number.
                 ' Otherwise the MAD limits stay.
@@ -320,18 +313,18 @@ Partial Public Class Melting_Curve
                     End If
                 End If
             Else
-                sngAveX = Ceiling
-                sngAveY = Floor
+                sngAveX = ControlX
+                sngAveY = ControlY
                 If sngAveX < XO Then
-                    sXm = -f2
-                    sXp = f2
-                    sYp = f2
-                    sYm = -f2
+                    sXm = -DeviationX
+                    sXp = DeviationX
+                    sYp = DeviationX
+                    sYm = -DeviationX
                 Else
-                    sXm = Ceiling - f2
-                    sXp = Ceiling + f2
-                    sYm = Floor - d2
-                    sYp = Floor + d2
+                    sXm = ControlX - DeviationX
+                    sXp = ControlX + DeviationX
+                    sYm = ControlY - DeviationY
+                    sYp = ControlY + DeviationY
                 End If
             End If
             ' A zero-height box is widened to ±2 so it stays visible and the dF/dT test has a
@@ -347,35 +340,35 @@ Partial Public Class Melting_Curve
             'This section was inserted to exclude samples that contribute to 
             'misleading or compromised results
             '*******************************************************************************
-            'Reset Ceiling and Floor
-            Ceiling = 0
-            Floor = 0
+            'Reset ControlX and ControlY
+            ControlX = 0
+            ControlY = 0
             'Check outliers if this is NOT the blank calculation
             i = 0
             ' Every well has the same aligned entry-6 position, so entry 6 is not tested for
             ' outliers.
-            If Not sngTemp = 6 Then
+            If Not iSlot = 6 Then
                 strText = strWells
                 ' strWells is rebuilt from the wells inside both limits at this entry that were
                 ' also in the previous list. Once a well drops out, it stays out for the lower
                 ' entries.
                 strWells = ":"
 
-                For Each Temp As String In Ele
-                    bln = True
+                For Each Temp As String In WellList
+                    bKeep = True
                     If PeakCount(CInt(Temp) - 1) <> intBest Then
-                        bln = False
-                    ElseIf SetsAnalyse(setindex, sngTemp) = True Then
+                        bKeep = False
+                    ElseIf SetsAnalyse(setindex, iSlot) = True Then
                         ' A zero raw position is kept as 0 rather than shifted by the alignment.
-                        If sTF(sngTemp, 0, CInt(Temp) - 1) = 0 Then
+                        If sTF(iSlot, 0, CInt(Temp) - 1) = 0 Then
                             Tm(i) = 0
                         Else
-                            Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                            Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
                         End If
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
-                        If Not Tm(i) >= sXm OrElse Not Tm(i) <= sXp Then bln = False
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
+                        If Not Tm(i) >= sXm OrElse Not Tm(i) <= sXp Then bKeep = False
 
-                        If Not (dfdT(i) >= sYm And dfdT(i) <= sYp) Then bln = False
+                        If Not (dfdT(i) >= sYm And dfdT(i) <= sYp) Then bKeep = False
                         sngDevX = Math.Abs(Tm(i) - avX) / sdX
                         sngDevY = Math.Abs(dfdT(i) - avY) / sdY
 
@@ -385,9 +378,9 @@ Partial Public Class Melting_Curve
                         If sngDevX > Deviations(i) Then Deviations(i) = sngDevX
                         If sngDevY > Deviations(i) Then Deviations(i) = sngDevY
                     Else
-                        bln = False
+                        bKeep = False
                     End If
-                    If bln = True Then
+                    If bKeep = True Then
                         If strText.IndexOf(":" & Temp & ":") <> -1 Then
                             strWells = strWells & Temp & ":"
                         End If
@@ -402,27 +395,27 @@ Partial Public Class Melting_Curve
 
             '*******************************************************************************
             i = 0
-            If bText And Not (sngTemp = 6) Then
+            If bText And Not (iSlot = 6) Then
 
-                For Each Temp As String In Ele
+                For Each Temp As String In WellList
                     If PeakCount(CInt(Temp) - 1) <> intBest Then
-                        If sTF(sngTemp, 0, CInt(Temp) - 1) = 0 Then
+                        If sTF(iSlot, 0, CInt(Temp) - 1) = 0 Then
                             Tm(i) = 0
                         Else
-                            Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                            Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
                         End If
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
                         ' The trailing "a" keeps a different peak count apart from "Ignored"
                         ' (entry not analysed). It is replaced by "DPC" when the report is built.
                         strPass = "Ignoreda"
                         strHeader = "Ignoreda"
-                    ElseIf SetsAnalyse(setindex, sngTemp) = True Then
-                        If sTF(sngTemp, 0, CInt(Temp) - 1) = 0 Then
+                    ElseIf SetsAnalyse(setindex, iSlot) = True Then
+                        If sTF(iSlot, 0, CInt(Temp) - 1) = 0 Then
                             Tm(i) = 0
                         Else
-                            Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                            Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
                         End If
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
 
                         If Tm(i) >= sXm And Tm(i) <= sXp Then
                             strHeader = "In"
@@ -435,24 +428,24 @@ Partial Public Class Melting_Curve
                             strPass = "Out"
                         End If
                     Else
-                        If sTF(sngTemp, 0, CInt(Temp) - 1) = 0 Then
+                        If sTF(iSlot, 0, CInt(Temp) - 1) = 0 Then
                             Tm(i) = 0
                         Else
-                            Tm(i) = sTF(sngTemp, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
+                            Tm(i) = sTF(iSlot, 0, CInt(Temp) - 1) - (sTF(6, 0, CInt(Temp) - 1) - sngCentre)
                         End If
-                        dfdT(i) = sTF(sngTemp, 1, CInt(Temp) - 1)
+                        dfdT(i) = sTF(iSlot, 1, CInt(Temp) - 1)
                         strPass = "Ignored"
                         strHeader = "Ignored"
                     End If
-                    WoExtremes(i) = WoExtremes(i) & vbTab & Tm(i).ToString & vbTab & strHeader & vbTab & dfdT(i).ToString & vbTab & strPass
+                    ReportRows(i) = ReportRows(i) & vbTab & Tm(i).ToString & vbTab & strHeader & vbTab & dfdT(i).ToString & vbTab & strPass
                     i = i + 1
                 Next
                 ' One header group is added per analysed entry, in order from entry 5 down to 0,
                 ' matching the six groups of the title row.
-                WoExtremes(WoExtremes.GetUpperBound(0) - 1) = WoExtremes(WoExtremes.GetUpperBound(0) - 1) & "Temperature " & vbTab & " Range " & vbTab & "dF/dT" & vbTab & " Range " & vbTab
+                ReportRows(ReportRows.GetUpperBound(0) - 1) = ReportRows(ReportRows.GetUpperBound(0) - 1) & "Temperature " & vbTab & " Range " & vbTab & "dF/dT" & vbTab & " Range " & vbTab
 
                 'New version, Tm
-                WoExtremes(WoExtremes.GetUpperBound(0)) = WoExtremes(WoExtremes.GetUpperBound(0)) & sngAveX & vbTab & "+/-" & (CInt((sXp - sXm) * 100) / 200).ToString & vbTab & sngAveY & vbTab & "+/-" & (CInt((sYp - sYm) * 100) / 200).ToString & vbTab
+                ReportRows(ReportRows.GetUpperBound(0)) = ReportRows(ReportRows.GetUpperBound(0)) & sngAveX & vbTab & "+/-" & (CInt((sXp - sXm) * 100) / 200).ToString & vbTab & sngAveY & vbTab & "+/-" & (CInt((sYp - sYm) * 100) / 200).ToString & vbTab
 
             End If
 
@@ -465,7 +458,7 @@ Partial Public Class Melting_Curve
             If bText = False Then
                 ' Boxes 2 units high or less are drawn in black instead of the entry colour.
                 If sngRange2 > 2 Then
-                    g.DrawRectangle(refPen(sngTemp), X_limit / Xrange * (sXm - XO), Y_limit - sYp * sngScale, sngRange + 1, sngRange2 * sngScale + 1)      'creates boxes
+                    g.DrawRectangle(refPen(iSlot), X_limit / Xrange * (sXm - XO), Y_limit - sYp * sngScale, sngRange + 1, sngRange2 * sngScale + 1)      'creates boxes
                 Else
                     g.DrawRectangle(Graticule, X_limit / Xrange * (sXm - XO), Y_limit - sYp * sngScale, sngRange + 1, sngRange2 * sngScale + 1)      'creates boxes
                 End If
@@ -476,7 +469,7 @@ Partial Public Class Melting_Curve
 
             End If
 
-        Next sngTemp
+        Next iSlot
         For Each p As Pen In refPen
             p.Dispose()
         Next
@@ -497,43 +490,43 @@ Partial Public Class Melting_Curve
             strItem & strHeader & "Tertiary peak" & strItem & strHeader & "trough" & strItem & "Overall score" & vbCrLf
 
 
-            ' With no blank, index stays -1 and the ratio column is against the faintest well.
-            If index = -1 Then
-                strTitle = strTitle & WoExtremes(WoExtremes.GetUpperBound(0) - 1) & "Overall." & vbTab & " Sample / faintest well" & vbTab & " Sample abs brightness" & vbTab & "Maximum deviation" & vbCrLf & WoExtremes(WoExtremes.GetUpperBound(0)) & vbTab & Concatinate(Concatinate.GetUpperBound(0)).ToString & vbCrLf
+            ' With no blank, BlankWell stays -1 and the ratio column is against the faintest well.
+            If BlankWell = -1 Then
+                strTitle = strTitle & ReportRows(ReportRows.GetUpperBound(0) - 1) & "Overall." & vbTab & " Sample / faintest well" & vbTab & " Sample abs brightness" & vbTab & "Maximum deviation" & vbCrLf & ReportRows(ReportRows.GetUpperBound(0)) & vbTab & BrightnessRatio(BrightnessRatio.GetUpperBound(0)).ToString & vbCrLf
             Else
-                strTitle = strTitle & WoExtremes(WoExtremes.GetUpperBound(0) - 1) & "Overall." & vbTab & " Sample / blank" & vbTab & " Sample abs brightness" & vbTab & "Curve quality" & vbCrLf & WoExtremes(WoExtremes.GetUpperBound(0)) & vbTab & Concatinate(Concatinate.GetUpperBound(0)).ToString & vbCrLf
+                strTitle = strTitle & ReportRows(ReportRows.GetUpperBound(0) - 1) & "Overall." & vbTab & " Sample / blank" & vbTab & " Sample abs brightness" & vbTab & "Curve quality" & vbCrLf & ReportRows(ReportRows.GetUpperBound(0)) & vbTab & BrightnessRatio(BrightnessRatio.GetUpperBound(0)).ToString & vbCrLf
             End If
 
 
 
-            For j = 0 To WoExtremes.GetUpperBound(0) - 2
+            For j = 0 To ReportRows.GetUpperBound(0) - 2
                 ' The first tab field of a well row is the well name. The semicolons and upper
                 ' case match the well's token in tempPlate.
-                strColor = ";" & WoExtremes(j).Substring(0, WoExtremes(j).IndexOf(ControlChars.Tab)).ToUpper & ";"
-                If WoExtremes(j) <> "" Then
+                strToken = ";" & ReportRows(j).Substring(0, ReportRows(j).IndexOf(ControlChars.Tab)).ToUpper & ";"
+                If ReportRows(j) <> "" Then
 
 
-                    If WoExtremes(j).IndexOf("Ignoreda") <> -1 Then
+                    If ReportRows(j).IndexOf("Ignoreda") <> -1 Then
                         'Replace string
-                        WoExtremes(j) = WoExtremes(j) & vbTab & "Different peak count." & vbTab & CSng(CInt(Concatinate(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(varSplit(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strColor.Replace(";", "") & vbCrLf
+                        ReportRows(j) = ReportRows(j) & vbTab & "Different peak count." & vbTab & CSng(CInt(BrightnessRatio(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(WellList(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strToken.Replace(";", "") & vbCrLf
 
-                        WoExtremes(j) = WoExtremes(j).Replace("Ignoreda", "DPC")
-                        tempPlate = tempPlate.Replace(strColor, "DPC")
+                        ReportRows(j) = ReportRows(j).Replace("Ignoreda", "DPC")
+                        tempPlate = tempPlate.Replace(strToken, "DPC")
                     Else
-                        If WoExtremes(j).IndexOf("Out") = -1 Then
-                            WoExtremes(j) = WoExtremes(j) & vbTab & "Same (" & Deviations(j).ToString & " sd)" & vbTab & CSng(CInt(Concatinate(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(varSplit(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strColor.Replace(";", "") & vbCrLf
-                            tempPlate = tempPlate.Replace(strColor, "Same")
+                        If ReportRows(j).IndexOf("Out") = -1 Then
+                            ReportRows(j) = ReportRows(j) & vbTab & "Same (" & Deviations(j).ToString & " sd)" & vbTab & CSng(CInt(BrightnessRatio(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(WellList(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strToken.Replace(";", "") & vbCrLf
+                            tempPlate = tempPlate.Replace(strToken, "Same")
                         Else
                             ' Each "Out" removed shortens the row by three characters, so this
                             ' counts the Out marks. Example: 6 characters removed gives 2. Both
                             ' axes count, so six entries give at most 12.
-                            intOutCount = CInt((WoExtremes(j).Length - WoExtremes(j).Replace("Out", "").Length) / 3)
-                            WoExtremes(j) = WoExtremes(j) & vbTab & "Different at " & intOutCount.ToString & " points (" & Deviations(j).ToString & " sd)" & vbTab & CSng(CInt(Concatinate(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(varSplit(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strColor.Replace(";", "") & vbCrLf
-                            tempPlate = tempPlate.Replace(strColor, intOutCount.ToString & " (" & Deviations(j).ToString & " sd)")
+                            intOutCount = CInt((ReportRows(j).Length - ReportRows(j).Replace("Out", "").Length) / 3)
+                            ReportRows(j) = ReportRows(j) & vbTab & "Different at " & intOutCount.ToString & " points (" & Deviations(j).ToString & " sd)" & vbTab & CSng(CInt(BrightnessRatio(j) * 100) / 100).ToString & vbTab & CInt(SetBrightness(CInt(WellList(j)) - 1)).ToString & vbTab & CrudScore(j).ToString & vbTab & strToken.Replace(";", "") & vbCrLf
+                            tempPlate = tempPlate.Replace(strToken, intOutCount.ToString & " (" & Deviations(j).ToString & " sd)")
                         End If
                     End If
 
-                    strTitle = strTitle & WoExtremes(j)
+                    strTitle = strTitle & ReportRows(j)
                 End If
             Next j
 
@@ -545,13 +538,13 @@ Partial Public Class Melting_Curve
             'Draw destination and ref bars
             X_Y_Scale(g, Xrange, XO)
 
-            Dim b As Pen
-            b = New Pen(Color.Red, 1)
-            ' These red lines mark the cutoff height Result(1) and temperature Result(0) from
+            Dim pRed As Pen
+            pRed = New Pen(Color.Red, 1)
+            ' These red lines mark the cutoff height Cutoffs(1) and temperature Cutoffs(0) from
             ' Get_Cutoff_Set.
-            g.DrawLine(b, 0, Y_limit - Result(1) * sngScale, X_limit, Y_limit - Result(1) * sngScale)
-            g.DrawLine(b, X_limit / Xrange * (Result(0) - XO), Y_limit, X_limit / Xrange * (Result(0) - XO), 0)
-            b.Dispose()
+            g.DrawLine(pRed, 0, Y_limit - Cutoffs(1) * sngScale, X_limit, Y_limit - Cutoffs(1) * sngScale)
+            g.DrawLine(pRed, X_limit / Xrange * (Cutoffs(0) - XO), Y_limit, X_limit / Xrange * (Cutoffs(0) - XO), 0)
+            pRed.Dispose()
 
         End If
         Return Nothing
@@ -665,7 +658,7 @@ Partial Public Class Melting_Curve
         Dim i As Integer
         Dim j As Integer
         Dim temp(0) As Single
-        Dim total As Integer
+        Dim middle As Integer
 
 
         ' Zeros are left out of the median.
@@ -682,7 +675,7 @@ Partial Public Class Melting_Curve
         Array.Sort(temp)
         ' For an even count this takes the lower middle value. Example: four values give index 3 \
         ' 2 = 1.
-        total = temp.GetUpperBound(0) \ 2
-        Return temp(total)
+        middle = temp.GetUpperBound(0) \ 2
+        Return temp(middle)
     End Function
 End Class

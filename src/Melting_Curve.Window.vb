@@ -34,7 +34,7 @@ Partial Public Class Melting_Curve
         Me.miPointThree = New System.Windows.Forms.MenuItem()
         Me.miCycleView = New System.Windows.Forms.MenuItem()
         Me.miAutoCycle = New System.Windows.Forms.MenuItem()
-        Me.miCycleManuel = New System.Windows.Forms.MenuItem()
+        Me.miCycleManual = New System.Windows.Forms.MenuItem()
         Me.miReset = New System.Windows.Forms.MenuItem()
         Me.miShowShoulder = New System.Windows.Forms.MenuItem()
         Me.miMultiSets = New System.Windows.Forms.MenuItem()
@@ -231,7 +231,7 @@ Partial Public Class Melting_Curve
         'miCycleView
         '
         Me.miCycleView.Index = 1
-        Me.miCycleView.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.miAutoCycle, Me.miCycleManuel, Me.miReset})
+        Me.miCycleView.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.miAutoCycle, Me.miCycleManual, Me.miReset})
         Me.miCycleView.Text = "Cycle"
         '
         'miAutoCycle
@@ -239,10 +239,10 @@ Partial Public Class Melting_Curve
         Me.miAutoCycle.Index = 0
         Me.miAutoCycle.Text = "Automatic"
         '
-        'miCycleManuel
+        'miCycleManual
         '
-        Me.miCycleManuel.Index = 1
-        Me.miCycleManuel.Text = "Manual"
+        Me.miCycleManual.Index = 1
+        Me.miCycleManual.Text = "Manual"
         '
         'miReset
         '
@@ -611,10 +611,10 @@ Partial Public Class Melting_Curve
     Private Sub Melting_Curve_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Only the Internet, Intranet, NoZone and Untrusted zones raise a warning. Any other zone
         ' starts silently.
-        Dim userlevel As Security.Policy.Zone = Security.Policy.Zone.CreateFromUrl(My.Application.Info.DirectoryPath)
-        Select Case userlevel.SecurityZone.ToString.ToUpper
+        Dim zone As Security.Policy.Zone = Security.Policy.Zone.CreateFromUrl(My.Application.Info.DirectoryPath)
+        Select Case zone.SecurityZone.ToString.ToUpper
             Case "Internet".ToUpper, "Intranet".ToUpper
-                MsgBox("The programme is running from the " & userlevel.SecurityZone.ToString & "." & vbCrLf & _
+                MsgBox("The programme is running from the " & zone.SecurityZone.ToString & "." & vbCrLf & _
                        "Depending on your computer settings the programme may not be able to open and/or save files." & vbCrLf & _
                        "If the programme does not respond when you try to open or save a file move the programme file to your desktop and retry.", _
                        MsgBoxStyle.Information, "Untrusted site")
@@ -651,9 +651,9 @@ Partial Public Class Melting_Curve
             ' The deviation defaults are 0.07 and 10.
             SetsDeviation(i, 0) = 7 * 0.01
             SetsDeviation(i, 1) = 10
-            SetSCutoff(i, 0) = 0
+            SetsCutoff(i, 0) = 0
             ' The cutoff range defaults to 0 to 5.7.
-            SetSCutoff(i, 1) = 50 * 0.114
+            SetsCutoff(i, 1) = 50 * 0.114
             XYfactor(i, 0) = 2.5
             XYfactor(i, 1) = 2.5
         Next
@@ -747,7 +747,7 @@ Partial Public Class Melting_Curve
         ' The stringency menus are refreshed after the redraw to show the values of the newly
         ' selected set.
         Dim Index As Integer = GetSetIndex()
-        SetStringence(Index)
+        SetStringency(Index)
     End Sub
 
     Private Sub pbMeltCurve_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMeltCurve.MouseDown

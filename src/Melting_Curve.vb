@@ -69,10 +69,10 @@ Partial Public Class Melting_Curve
     ''' </summary>
     Dim SetsAnalyse(95, 11) As Boolean
     Dim SetsName(95), SetsBlank(95), SetsWells(95), SetsControls(95), SetsWellName(95) As String
-    Dim SetsDeviation(95, 1), SetSCutoff(95, 1), SetBrightness(95) As Single
+    Dim SetsDeviation(95, 1), SetsCutoff(95, 1), SetBrightness(95) As Single
     Dim SetsColour(95) As Color
     Dim intCrudScore(95) As Int32
-    Dim GetFaintest As Single
+    Dim FaintestBrightness As Single
     Private sngScale As Single = 1
     Private What_to_draw As Function_To_Do = Function_To_Do.Draw
     ''' <summary>

@@ -147,7 +147,7 @@ Public Class AnalysisTests
         OpenPlate(frm, PlaLine(0, ":1:2:3:4:5:6:7:8:", Color.Blue, 0))
         Dim graph As PictureBox = CType(GetField(frm, "pbMeltCurve"), PictureBox)
         Dim adjust As MenuItem = CType(GetField(frm, "midFdTCutOff"), MenuItem)
-        Dim cutoff(,) As Single = CType(GetField(frm, "SetSCutoff"), Single(,))
+        Dim cutoff(,) As Single = CType(GetField(frm, "SetsCutoff"), Single(,))
         Dim sTF(,,) As Single = CType(GetField(frm, "sTF"), Single(,,))
 
         adjust.PerformClick()

@@ -103,7 +103,7 @@ Public Class PlateTests
         CType(GetField(frm, "SetsBlank"), String())(5) = ":10:"
         CType(GetField(frm, "SetsName"), String())(5) = "Probe"
         CType(GetField(frm, "SetsColour"), Color())(5) = Color.FromArgb(255, 12, 34, 56)
-        Dim cutoff(,) As Single = CType(GetField(frm, "SetSCutoff"), Single(,))
+        Dim cutoff(,) As Single = CType(GetField(frm, "SetsCutoff"), Single(,))
         cutoff(5, 0) = 55.5 : cutoff(5, 1) = 11.4
         CType(GetField(frm, "SetsDeviation"), Single(,))(0, 1) = 20
         Dim analyse(,) As Boolean = CType(GetField(frm, "SetsAnalyse"), Boolean(,))
@@ -121,7 +121,7 @@ Public Class PlateTests
         Assert.Equal(2, text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).Length)
         Dim other As Melting_Curve = NewMain()
         Invoke(other, "PlateSetUpOpen", text)
-        For Each name As String In {"SetsWells", "SetsBlank", "SetsControls", "SetsName", "SetSCutoff", "SetsDeviation", "SetsAnalyse"}
+        For Each name As String In {"SetsWells", "SetsBlank", "SetsControls", "SetsName", "SetsCutoff", "SetsDeviation", "SetsAnalyse"}
             Assert.Equal(CType(GetField(frm, name), IEnumerable), CType(GetField(other, name), IEnumerable))
         Next
         Assert.Equal(CType(GetField(frm, "SetsColour"), Color()).Select(Function(c) c.ToArgb), CType(GetField(other, "SetsColour"), Color()).Select(Function(c) c.ToArgb))
