@@ -701,14 +701,14 @@ Partial Public Class Melting_Curve
             gx.DrawLine(RedPen, 0, Ht - yN(1) * sngScale, Wd, Ht - yN(1) * sngScale)
             ' The red lines mark the height cutoff horizontally and the temperature cutoff
             ' vertically.
-            gx.DrawLine(RedPen, CSng(Wd / TSpan * (yN(0) - TFirst)), Ht, CSng(Wd / TSpan * (yN(0) - TFirst)), 0)
+            gx.DrawLine(RedPen, Wd / TSpan * (yN(0) - TFirst), Ht, Wd / TSpan * (yN(0) - TFirst), 0)
 
             For Each sWell In sWells
                 pl = CInt(sWell) - 1
                 For i = 0 To Hi - 10
                     ' Temperature(1) maps to x=0 and the temperature ten samples before the end
                     ' maps to x=994. The loop stops ten samples short to stay within that range.
-                    gx.DrawLine(p, CSng(Wd / TSpan * (Temperature(i) - TFirst)), Ht - (MeltData(i, pl) * sngScale), CSng(Wd / TSpan * (Temperature(i + 1) - TFirst)), Ht - (MeltData(i + 1, pl) * sngScale))
+                    gx.DrawLine(p, Wd / TSpan * (Temperature(i) - TFirst), Ht - (MeltData(i, pl) * sngScale), Wd / TSpan * (Temperature(i + 1) - TFirst), Ht - (MeltData(i + 1, pl) * sngScale))
                 Next
             Next
 

@@ -44,11 +44,11 @@ Partial Public Class Melting_Curve
                         btnDraw.Focus()
                     Case Function_To_Do.Stats
                         Create_Set(GetSetIndex(), False, g, btm)
-                        pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+                        pbMeltCurve.Image = btm
                         btnStats.Focus()
                     Case Function_To_Do.Analysis
                         Draw(g, btm)
-                        pbMeltCurve.Image = CType(btm, Image)
+                        pbMeltCurve.Image = btm
                         btnAdjust.Focus()
                 End Select
             Catch ex As Exception
@@ -70,12 +70,12 @@ Partial Public Class Melting_Curve
                     Case Function_To_Do.Draw
                         What_to_draw = Function_To_Do.Stats
                         Create_Set(GetSetIndex(), False, g, btm)
-                        pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+                        pbMeltCurve.Image = btm
                         btnStats.Focus()
                     Case Function_To_Do.Stats
                         What_to_draw = Function_To_Do.Analysis
                         Draw(g, btm)
-                        pbMeltCurve.Image = CType(btm, Image)
+                        pbMeltCurve.Image = btm
                         btnAdjust.Focus()
                 End Select
             End If
@@ -88,12 +88,12 @@ Partial Public Class Melting_Curve
                     Case Function_To_Do.Analysis
                         What_to_draw = Function_To_Do.Stats
                         Create_Set(GetSetIndex(), False, g, btm)
-                        pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+                        pbMeltCurve.Image = btm
                         btnStats.Focus()
                     Case Function_To_Do.Draw
                         What_to_draw = Function_To_Do.Analysis
                         Draw(g, btm)
-                        pbMeltCurve.Image = CType(btm, Image)
+                        pbMeltCurve.Image = btm
                         btnAdjust.Focus()
                 End Select
             End If
@@ -117,11 +117,11 @@ Partial Public Class Melting_Curve
             TempMax = CSng((pbMeltCurve.Width - ix) / pbMeltCurve.Width)
             HeightMax = CSng((pbMeltCurve.Height - iy) / pbMeltCurve.Height)
 
-            VH = TempMax + CSng(((TempMin - TempMax) / 2))
-            HH = HeightMax + CSng(((HeightMin - HeightMax) / 2))
+            VH = TempMax + (TempMin - TempMax) / 2
+            HH = HeightMax + (HeightMin - HeightMax) / 2
             ' Math.Abs keeps the half-extents positive whichever way the box was dragged.
-            V = CSng(Math.Abs(CType((VH - TempMax), Double)))
-            H = CSng(Math.Abs(CType((HH - HeightMax), Double)))
+            V = Math.Abs(VH - TempMax)
+            H = Math.Abs(HH - HeightMax)
 
             TMin = Temperature(1)
             TMax = Temperature(Temperature.GetUpperBound(0) - 10)
@@ -130,14 +130,14 @@ Partial Public Class Melting_Curve
             ' TMin now holds the span, and the 994 factors cancel, so OriginT = TMax - VH * span.
             ' Because VH is measured from the right edge, temperature falls as the box moves left.
             ' Example: TMax 90, span 50, VH 0.4 gives 70.
-            OriginT = TMax - CSng(994 * VH / (994 / TMin))
+            OriginT = TMax - 994 * VH / (994 / TMin)
             ' Fluorescence centre of the box, using the same height-to-value rule as the
             ' left-click cutoff. Example: HH 0.5 and sngScale 0.5 give 633.
-            OriginF = CSng(633 * HH / sngScale)
+            OriginF = 633 * HH / sngScale
             ' V and H become the box half-width in degrees and half-height in fluorescence units.
             ' Example: V 0.1 with a 50 degree span gives 5.
-            V = CSng(994 * V / (994 / TMin))
-            H = CSng(633 * H / sngScale)
+            V = 994 * V / (994 / TMin)
+            H = 633 * H / sngScale
 
             ' The current view is redrawn onto the fresh bitmap before the selection is drawn over
             ' it. From the Draw view, selection switches to Analysis.
@@ -148,11 +148,11 @@ Partial Public Class Melting_Curve
                     btnAdjust.Focus()
                 Case Function_To_Do.Stats
                     Create_Set(GetSetIndex(), False, g, btm)
-                    pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+                    pbMeltCurve.Image = btm
                     btnStats.Focus()
                 Case Function_To_Do.Analysis
                     Draw(g, btm)
-                    pbMeltCurve.Image = CType(btm, Image)
+                    pbMeltCurve.Image = btm
                     btnAdjust.Focus()
             End Select
 
@@ -203,7 +203,7 @@ Partial Public Class Melting_Curve
         cboSets.Items.Clear()
         cboSets.Text = ""
         For i As Integer = 0 To 95
-            SetsName(i) = "Set " & CStr(i + 1).ToString
+            SetsName(i) = "Set " & CStr(i + 1)
             SetsColour(i) = BackColor
             SetsWells(i) = ":"
             SetsBlank(i) = ":"
@@ -310,7 +310,7 @@ Partial Public Class Melting_Curve
                     ' Draw returns the bitmap, and each chosen set is drawn over the previous ones.
                     btm = Draw(g, btm, GetSetIndex(strS))
                 Next
-                pbMeltCurve.Image = CType(btm, System.Drawing.Image)
+                pbMeltCurve.Image = btm
             Else
                 Exit Sub
             End If

@@ -17,7 +17,7 @@ Partial Public Class Melting_Curve
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        WellList = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(":"c) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
@@ -138,7 +138,7 @@ Partial Public Class Melting_Curve
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        WellList = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(":"c) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
@@ -232,7 +232,7 @@ Partial Public Class Melting_Curve
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim TSpan As Single
         Dim Xn As Single, Yn As Single
-        WellList = Wells.Split(CType(":", Char)) : strVal = ""
+        WellList = Wells.Split(":"c) : strVal = ""
         PenV = New Pen(Color.Red, 1)
 
         Sc = 994 'Picture 1 X value
@@ -360,7 +360,7 @@ Partial Public Class Melting_Curve
 
         Dim Wells As String = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2)
         Dim Output() As String
-        WellList = Wells.Split(CType(":", Char))
+        WellList = Wells.Split(":"c)
         Pos = WellList.GetUpperBound(0)
         ' ConID is the plate well number of the control, one-based like every entry in the list.
         ConID = CInt(WellList(ControlID))
@@ -471,7 +471,7 @@ Partial Public Class Melting_Curve
         If Xrange = 0 Then Xrange = 0.12
         If Yrange = 0 Then Yrange = 10
         Dim Wells As String = Subset
-        Dim StrArr() As String = Wells.Split(CType(":", Char))
+        Dim StrArr() As String = Wells.Split(":"c)
         For Each Subs As String In StrArr
             For I = 0 To 95
                 ' A well may belong to only one set, so it is removed from the wells, blanks and

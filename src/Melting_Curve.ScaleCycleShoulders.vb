@@ -737,7 +737,7 @@ Partial Public Class Melting_Curve
         End Try
 
         ' At 5.7 pixels per unit, matching the y axis labels, 2 units become 11.4 pixels.
-        sngRangeVert = CType(sngRangeVert * 570 / 100, Single) 'put on the same scale as the drawing (better to do it here once than every time in the loop)
+        sngRangeVert = sngRangeVert * 570 / 100 'put on the same scale as the drawing (better to do it here once than every time in the loop)
 
         ProduceSet(iSet, ControlID, sngRangeTemp, sngRangeVert)
 

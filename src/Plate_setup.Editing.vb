@@ -148,7 +148,7 @@ Partial Public Class Plate_setup
     Private Sub txtName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.LostFocus
 
         ' The name is stored only when focus leaves the box.
-        SetsName(cboSets.SelectedIndex) = txtName.Text.ToString
+        SetsName(cboSets.SelectedIndex) = txtName.Text
 
     End Sub
 
@@ -257,8 +257,8 @@ Partial Public Class Plate_setup
         ' becomes ":5:13:".
         Dim BtnTag2 As String = BtnTag & ":"
         n = cboSets.SelectedIndex
-        If txtX.Text.ToString = "" Then txtX.Text = "0"
-        If txtY.Text.ToString = "" Then txtY.Text = "0"
+        If txtX.Text = "" Then txtX.Text = "0"
+        If txtY.Text = "" Then txtY.Text = "0"
         ' Any change to the well layout clears the stored plate name.
         setsPlateName = ""
         If chkBlank.Checked = True Or chkControl.Checked = True Then
@@ -281,9 +281,9 @@ Partial Public Class Plate_setup
                 ' and the control pass colour it. Deviations are read from txtX and txtY here,
                 ' which is why empty boxes were set to "0" above; converting "" to Single fails.
                 SetsControl(n) += BtnTag2
-                SetsDeviation(n, 0) = txtX.Text.ToString
+                SetsDeviation(n, 0) = txtX.Text
                 ' The dF/dT deviation is typed as shown, in percent, and stored scaled by 570/100.
-                SetsDeviation(n, 1) = CSng(txtY.Text.ToString) * 570 / 100
+                SetsDeviation(n, 1) = CSng(txtY.Text) * 570 / 100
                 SetsWells(n) += BtnTag & ":"
             End If
 
@@ -428,7 +428,7 @@ Partial Public Class Plate_setup
     End Sub
     Private Sub txtX_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtX.LostFocus
         Try
-            Dim x As Single = CSng(txtX.Text.ToString)
+            Dim x As Single = CSng(txtX.Text)
             ' The value is clamped to 0 to 100, and unreadable text is replaced with 0. It reaches
             ' SetsDeviation only when the next control well is marked.
             If x > 100 Then
@@ -443,7 +443,7 @@ Partial Public Class Plate_setup
     End Sub
     Private Sub txtY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtY.LostFocus
         Try
-            Dim y As Single = CSng(txtY.Text.ToString)
+            Dim y As Single = CSng(txtY.Text)
             If y > 100 Then
                 txtY.Text = "100"
             ElseIf y < 0 Then
@@ -458,7 +458,7 @@ Partial Public Class Plate_setup
         Try
             Dim x As Single
             Try
-                x = CSng(txttempCutOff.Text.ToString)
+                x = CSng(txttempCutOff.Text)
                 ' The temperature cut-off is limited to 0 to 100, and unreadable input falls back
                 ' to 50.
                 If x > 100 Then
@@ -472,7 +472,7 @@ Partial Public Class Plate_setup
 
             ' The value is reparsed from the box, so the clamped or defaulted text is what gets
             ' stored, rounded to two decimals; 37.456 is stored as 37.46.
-            SetsCutOff(cboSets.SelectedIndex, 0) = Math.Round(CSng(txttempCutOff.Text.ToString), 2)
+            SetsCutOff(cboSets.SelectedIndex, 0) = Math.Round(CSng(txttempCutOff.Text), 2)
         Catch ex As Exception
             SetsCutOff(cboSets.SelectedIndex, 0) = 50
         End Try
@@ -481,7 +481,7 @@ Partial Public Class Plate_setup
         Try
             Dim x As Single
             Try
-                x = CSng(txtYCutOff.Text.ToString)
+                x = CSng(txtYCutOff.Text)
                 ' The slope cut-off is limited to 0 to 50 percent, and unreadable input falls back
                 ' to 10.
                 If x > 50 Then
@@ -498,7 +498,7 @@ Partial Public Class Plate_setup
 
             ' This converts the 0 to 50 percentage to stored units: 10 becomes 57 and 50 becomes
             ' 285. x is set in each branch above because x, not the box text, is what gets scaled.
-            x = CSng(570 * x / 100)
+            x = 570 * x / 100
             SetsCutOff(cboSets.SelectedIndex, 1) = Math.Round(x, 2)
 
         Catch ex As Exception
@@ -508,18 +508,18 @@ Partial Public Class Plate_setup
     Private Sub chkAnalyse_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkana1.CheckedChanged, chkana3.CheckedChanged, chkana4.CheckedChanged, chkana5.CheckedChanged, chkana6.CheckedChanged, chkana2.CheckedChanged, chkSS6.CheckedChanged, chkSS1.CheckedChanged, chkSS4.CheckedChanged, chkSS2.CheckedChanged, chkSS5.CheckedChanged, chkSS3.CheckedChanged
         Dim n As Integer = cboSets.SelectedIndex
         If bLoading = False Then
-            SetsAnalysis(n, 0) = CBool(chkana1.Checked)
-            SetsAnalysis(n, 1) = CBool(chkana2.Checked)
-            SetsAnalysis(n, 2) = CBool(chkana3.Checked)
-            SetsAnalysis(n, 3) = CBool(chkana4.Checked)
-            SetsAnalysis(n, 4) = CBool(chkana5.Checked)
-            SetsAnalysis(n, 5) = CBool(chkana6.Checked)
-            SetsAnalysis(n, 6) = CBool(chkSS1.Checked)
-            SetsAnalysis(n, 7) = CBool(chkSS2.Checked)
-            SetsAnalysis(n, 8) = CBool(chkSS3.Checked)
-            SetsAnalysis(n, 9) = CBool(chkSS4.Checked)
-            SetsAnalysis(n, 10) = CBool(chkSS5.Checked)
-            SetsAnalysis(n, 11) = CBool(chkSS6.Checked)
+            SetsAnalysis(n, 0) = chkana1.Checked
+            SetsAnalysis(n, 1) = chkana2.Checked
+            SetsAnalysis(n, 2) = chkana3.Checked
+            SetsAnalysis(n, 3) = chkana4.Checked
+            SetsAnalysis(n, 4) = chkana5.Checked
+            SetsAnalysis(n, 5) = chkana6.Checked
+            SetsAnalysis(n, 6) = chkSS1.Checked
+            SetsAnalysis(n, 7) = chkSS2.Checked
+            SetsAnalysis(n, 8) = chkSS3.Checked
+            SetsAnalysis(n, 9) = chkSS4.Checked
+            SetsAnalysis(n, 10) = chkSS5.Checked
+            SetsAnalysis(n, 11) = chkSS6.Checked
         End If
     End Sub
 
