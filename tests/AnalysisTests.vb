@@ -3,7 +3,7 @@ Imports Xunit
 Public Class AnalysisTests
 
     ''' <summary>
-    ''' Job 2: the run and the .tem beside it are read, normalised and searched for peaks. Slot 5
+    ''' The run and the .tem beside it are read, normalised and searched for peaks. Slot 5
     ''' of sTF holds a well's last (primary) peak, slot 3 the one before it, slot 6 the end of the
     ''' last melt.
     ''' </summary>
@@ -24,7 +24,7 @@ Public Class AnalysisTests
     End Sub
 
     ''' <summary>
-    ''' Job 2: File > Open data file... with a field that is no number says so in an Error box.
+    ''' File > Open data file... with a field that is no number says so in an Error box.
     ''' </summary>
     <Fact>
     Public Sub OpenDataFileReportsAFieldThatIsNoNumber()
@@ -40,7 +40,7 @@ Public Class AnalysisTests
         Assert.Contains("Error", titles)
     End Sub
 
-    ''' <summary>Job 21: File > Exit fades the window out and closes it.</summary>
+    ''' <summary>File > Exit fades the window out and closes it.</summary>
     <Fact>
     Public Sub ExitFadesOutAndCloses()
         Dim frm As Melting_Curve = NewMain()
@@ -62,7 +62,7 @@ Public Class AnalysisTests
     End Function
 
     ''' <summary>
-    ''' Job 11: a temperature stringency preset sets the factor of the selected set and the menu
+    ''' A temperature stringency preset sets the factor of the selected set and the menu
     ''' caption, and a larger factor widens the set's ranges. Custom... asks through Input_Form,
     ''' which stays open on a value out of its range and closes with OK on one inside it.
     ''' </summary>
@@ -111,7 +111,7 @@ Public Class AnalysisTests
     End Function
 
     ''' <summary>
-    ''' Job 14: Standardise peak height > Secondary peak, answered Yes, reads the data again and
+    ''' Standardise peak height > Secondary peak, answered Yes, reads the data again and
     ''' scales each curve on its secondary peak; a curve with one peak keeps its primary at 570.
     ''' </summary>
     <Fact>
@@ -137,7 +137,7 @@ Public Class AnalysisTests
     End Sub
 
     ''' <summary>
-    ''' Job 15: after Adjust dF/dT cut off, a left click on the graph sets the height cutoff of the
+    ''' After Adjust dF/dT cut off, a left click on the graph sets the height cutoff of the
     ''' selected set from the click's height and a right click the temperature cutoff from its
     ''' place across; the peaks are found again with them.
     ''' </summary>

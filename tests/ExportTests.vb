@@ -17,7 +17,7 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Job 16: Export > Current set to file writes a report of the set with a row for each of its
+    ''' Export > Current set to file writes a report of the set with a row for each of its
     ''' wells, named as on the plate; the wider melt of A4 is marked Out, the others Same.
     ''' </summary>
     <Fact>
@@ -36,7 +36,7 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Job 17: Export > All sets to file writes the file names, the Summary and a report of each
+    ''' Export > All sets to file writes the file names, the Summary and a report of each
     ''' set in the combo, here sets 1 and 3, with their wells named.
     ''' </summary>
     <Fact>
@@ -56,7 +56,7 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Job 18: Save curve image... saves the graph as drawn, 994 x 633 in the set's colour, even
+    ''' Save curve image... saves the graph as drawn, 994 x 633 in the set's colour, even
     ''' after Export > Current set to file has made its report (here cancelled at the dialog).
     ''' </summary>
     <Fact>
@@ -74,7 +74,7 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' Job 20: each plate of the folder and of its subfolders is run against the data beside it
+    ''' Each plate of the folder and of its subfolders is run against the data beside it
     ''' and reported in run1.unc-plate.xls, with the cutoffs of that plate and the wells named.
     ''' </summary>
     <Fact>

@@ -5,7 +5,7 @@ Imports Xunit
 Public Class PlateTests
 
     ''' <summary>
-    ''' Job 3: Plate setup > New opens the plate setup with 96 empty sets. In set 3 a click on A1
+    ''' Plate setup > New opens the plate setup with 96 empty sets. In set 3 a click on A1
     ''' adds it and a second click takes it out, C on A2 toggles the rest of its column, and with
     ''' "Set blank" ticked a click on B1 makes it the blank. OK hands the sets and the well names
     ''' back to the main window.
@@ -43,7 +43,7 @@ Public Class PlateTests
     End Sub
 
     ''' <summary>
-    ''' Job 3: Plate setup > View edits copies of the sets, so a new name and a new well (C5 = 35)
+    ''' Plate setup > View edits copies of the sets, so a new name and a new well (C5 = 35)
     ''' are dropped with Cancel.
     ''' </summary>
     <Fact>
@@ -65,7 +65,7 @@ Public Class PlateTests
     End Sub
 
     ''' <summary>
-    ''' Job 4: Plate setup > Clear empties every set and the plate file name and disables the views.
+    ''' Plate setup > Clear empties every set and the plate file name and disables the views.
     ''' It empties the set combo too, so Previous, Next and Export > Current set (cancelled at its
     ''' dialog) reach none of the emptied sets, whose default names the plate used.
     ''' </summary>
@@ -90,7 +90,7 @@ Public Class PlateTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 5 and 6: File > Plate files > Save writes the used sets to the plate file, and Open
+    ''' File > Plate files > Save writes the used sets to the plate file, and Open
     ''' reads them back alike; a line with too few fields keeps what it has and sets both
     ''' stringency factors to 4.
     ''' </summary>
@@ -133,7 +133,7 @@ Public Class PlateTests
     End Sub
 
     ''' <summary>
-    ''' Job 19: the plate image paints each well of a set in the set's colour, and writes each
+    ''' The plate image paints each well of a set in the set's colour, and writes each
     ''' well's name in the well's own text colour.
     ''' </summary>
     <Fact>

@@ -3,7 +3,7 @@ Imports Xunit
 Public Class SetTests
 
     ''' <summary>
-    ''' Job 12: a new set from a control well takes the wells whose peaks and troughs lie in the
+    ''' A new set from a control well takes the wells whose peaks and troughs lie in the
     ''' ranges round the control's, records the control, and leaves the others in the old set.
     ''' </summary>
     <Fact>
@@ -19,7 +19,7 @@ Public Class SetTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 12 and 9: choosing another set drops the highlight (here the 16th well of set 1), so
+    ''' Choosing another set drops the highlight (here the 16th well of set 1), so
     ''' Selected curve... makes no set from a position in the old set.
     ''' </summary>
     <Fact>
@@ -38,7 +38,7 @@ Public Class SetTests
     End Sub
 
     ''' <summary>
-    ''' Job 13: after Selected peaks..., a press and a drag on the Peaks view draw the box on a copy
+    ''' After Selected peaks..., a press and a drag on the Peaks view draw the box on a copy
     ''' of the graph, with no click on the graph before; the copy a later move replaces is disposed.
     ''' A run of ten readings lets the box be drawn and released too.
     ''' </summary>
@@ -68,7 +68,7 @@ Public Class SetTests
     End Sub
 
     ''' <summary>
-    ''' Job 13: a box drawn round the secondary peaks of wells 17-24, answered Yes, makes a set of
+    ''' A box drawn round the secondary peaks of wells 17-24, answered Yes, makes a set of
     ''' just those wells.
     ''' </summary>
     <Fact>
@@ -98,7 +98,7 @@ Public Class SetTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 13 and 9: a box that takes every well of the set on the Peaks view while the automatic
+    ''' A box that takes every well of the set on the Peaks view while the automatic
     ''' cycle runs makes the new set; the cycle waits while the plate setup is open and goes on after.
     ''' </summary>
     <Fact>

@@ -13,7 +13,7 @@ Public Class ViewTests
     End Function
 
     ''' <summary>
-    ''' Job 7: the raw, normalised and peak views draw the set chosen in the combo; the mouse wheel
+    ''' The raw, normalised and peak views draw the set chosen in the combo; the mouse wheel
     ''' and clicks on the graph move between sets and views.
     ''' </summary>
     <Fact>
@@ -43,7 +43,7 @@ Public Class ViewTests
         Assert.True(CountColour(graph.Image, Color.Magenta) > 0)
     End Sub
 
-    ''' <summary>Job 8: a scale item sets the scale and is left the only one checked.</summary>
+    ''' <summary>A scale item sets the scale and is left the only one checked.</summary>
     <Fact>
     Public Sub ScaleItemSetsTheScale()
         Dim frm As Melting_Curve = NewMain()
@@ -54,7 +54,7 @@ Public Class ViewTests
     End Sub
 
     ''' <summary>
-    ''' Job 9: Next and Previous (clicked through OnClick, as the window is hidden) step through the
+    ''' Next and Previous (clicked through OnClick, as the window is hidden) step through the
     ''' set's wells, wrapping at both ends; Reset shows the first well again.
     ''' </summary>
     <Fact>
@@ -74,7 +74,7 @@ Public Class ViewTests
     End Sub
 
     ''' <summary>
-    ''' Job 10: the sets ticked in the overlay dialog come back from its SetsName and are drawn
+    ''' The sets ticked in the overlay dialog come back from its SetsName and are drawn
     ''' over each other.
     ''' </summary>
     <Fact>
