@@ -671,7 +671,6 @@ Partial Public Class Melting_Curve
         Dim gx As Graphics
         Dim pl, Hi, Wd, Ht, i As Integer
         Dim p As Pen
-        Dim myColour As Color
         Dim RedPen As Pen
         Dim sWells() As String
         Dim sWell As String
@@ -689,10 +688,9 @@ Partial Public Class Melting_Curve
             TSpan -= TFirst
             If sSet = -1 Then Exit Sub
             yN = Get_Cutoff_Set(sSet)
-            myColour = SetsColour(sSet)
             btm = New Bitmap(Wd, Ht, Imaging.PixelFormat.Format32bppArgb)
             gx = Graphics.FromImage(btm)
-            p = New Pen(myColour, 1.0)
+            p = New Pen(SetsColour(sSet), 1.0)
             ' Strips the outer colons so that ":3:7:" splits into "3" and "7".
             sWell = SetsWells(sSet).Substring(1, SetsWells(sSet).Length - 2)
             sWells = sWell.Split(":")

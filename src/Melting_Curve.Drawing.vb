@@ -18,7 +18,6 @@ Partial Public Class Melting_Curve
             Dim p2 As Pen
             Dim pgHeight As Integer
             Dim h As Integer
-            Dim GraphColour As Color
             Dim firstTemperature As Single
             Dim lastTemperature As Single
             Dim pgWidth As Integer
@@ -41,9 +40,8 @@ Partial Public Class Melting_Curve
             ' fails in the Try even with no set selected.
             If SetIndex = -1 Then Return btm
             Cutoffs = Get_Cutoff_Set(SetIndex)
-            GraphColour = SetsColour(SetIndex)
             g = Graphics.FromImage(btm)
-            p2 = New Pen(GraphColour, 1)
+            p2 = New Pen(SetsColour(SetIndex), 1)
             ' Drops one wrapping character at each end, then splits on ':' into 1-based well
             ' numbers.
             Well = SetsWells(SetIndex).Substring(1, SetsWells(SetIndex).Length - 2).Split(":"c)

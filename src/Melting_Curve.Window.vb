@@ -746,8 +746,7 @@ Partial Public Class Melting_Curve
         If shown IsNot Nothing AndAlso shown IsNot pbMeltCurve.Image Then shown.Dispose()
         ' The stringency menus are refreshed after the redraw to show the values of the newly
         ' selected set.
-        Dim Index As Integer = GetSetIndex()
-        SetStringency(Index)
+        SetStringency(GetSetIndex())
     End Sub
 
     Private Sub pbMeltCurve_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMeltCurve.MouseDown
