@@ -329,7 +329,6 @@ Partial Public Class Melting_Curve
         Dim TS As Single = Temperature(1)
         Dim TD As Single = Temperature(Temperature.GetUpperBound(0) - 1)
         TD -= TS
-        TargetHeight = 633
         Hi = MeltData.GetUpperBound(0)
         ' clear data
         ReDim yN(1)
